@@ -1,0 +1,111 @@
+Module Module1
+    ''' <summary>
+    ''' As a Structure this is a value type. Assigning MeshChk to a local copies the fields, but the
+    ''' arrays inside stay shared, so writing into the copy's X also changes MeshChk.
+    ''' </summary>
+    Public Structure MeshPlot
+        ''' <summary>
+        ''' Every array field starts as Nothing and must be sized with ReDim before any element is
+        ''' read or written.
+        ''' </summary>
+        Public X(,) As Double           'Predefined Coordinate of the model
+        Public Y(,) As Double
+        Public Z(,) As Double
+        Public Panel(,,) As Integer     'Panel definition
+        Public TotModel As Integer      'Total Model in Section
+        Public Length As Double         'Length of Model element also used for Circle type
+        Public Depth As Double          'Depth of Model element also used for Circle type
+        Public NorVec(,,) As Double     'Normal Vector
+        Public CallFrom As Integer      'condition from user define is call
+    End Structure
+
+    Public Structure ImageCtr
+        Public Bnum As Integer
+        Public Itype As Integer
+        Public WLgt As Integer
+        Public WAng As Integer
+        Public EnerMot() As Double      'Energy value regarding to Motion
+        Public WaveLPhs() As Double     'wave phase length regarding to wave length lambda
+        Public PresColor(,,) As Double  'Array for surface panel and value for the Pressure
+        Public ImageVideo As Integer
+        Public FileName As String
+        Public RotVal() As Double
+        Public MoveVal() As Double
+    End Structure
+
+    Public Structure RadWPlot
+        Public X(,) As Double           'Predefined Coordinate of the model
+        Public Y(,) As Double
+        Public WampCol(,,) As Double    'Wave Amplitude for each particle
+        Public Panel(,,) As Integer     'Panel definition
+        Public TotModel As Integer      'Total Model in Section
+        Public Length As Double         'Length of Model element also used for Circle type
+        Public Width As Double          'Width of Model element also used for Circle type
+    End Structure
+
+    ''' <summary>
+    ''' The same rule holds for all array fields here. The scalar fields start at zero until set.
+    ''' </summary>
+    Public Structure RadCond
+        Public PlaneXLgt(,) As Double   'x-Length of Plane from Wave Direction
+        Public PlaneYLgt(,) As Double   'y-Length of Plane from Wave Direction
+        Public PlaneNor(,) As Double    'Normal Vector of Wave
+        Public PlaneTang(,) As Double   'Tangential Vector of Wave
+        Public PlaneArcL(,) As Double   'Arc Length
+        Public PlaneDst(,) As Double    'Horizontal Distance or Plane
+        Public PlaneSegCoorX(,,) As Double      'Segment Coordinate for x-Wave Plane
+        Public PlaneSegCoorY(,,) As Double      'Segment Coordinate for y-Wave Plane
+        Public PlaneSegLgt(,) As Double         'Segment Measurement
+        Public PlaneSegForX(,,) As Double       'Segment Force Point X
+        Public PlaneSegForY(,,) As Double       'Segment Force Point Y
+        Public StreamCoorX(,,) As Double        'All Stream Lines
+        Public StreamCoorY(,,) As Double
+        Public StreamA(,,) As Double
+        Public StreamB(,,) As Double
+        Public StreamC(,,) As Double
+        Public PitchX As Double                 'Pitching in X-plane
+        Public PitchZ As Double                 'Pitching in Z-Plane
+        Public RollY As Double                  'Rolling in Y-Plane
+        Public RollZ As Double                  'Rolling in Z-Plane
+        Public YawX As Double                   'Yaw in X
+        Public YawY As Double                   'Yaw in Y
+        Public PitZEner As Double               'Energy for Pitching in Z-plane
+        Public RolZEner As Double               'Energy for Rolling in Z-Plane
+        Public YawXEner As Double               'Energy for Yaw in X
+        Public YawYEner As Double               'Energy for Yaw in Y
+        Public StreamLgtIni As Double           'Stream Length
+    End Structure
+
+    Public Structure SetupChk
+        Public Title() As String
+        Public Status() As Integer
+        Public Sel_Inter As Integer
+    End Structure
+
+    Public Structure Hstatic
+        Public MName As String
+    End Structure
+
+    ''' <summary>
+    ''' The fields default to zero, so an unset GetPoint is the origin.
+    ''' </summary>
+    Public Structure TDPoint
+        Public X As Double
+        Public Y As Double
+        Public Z As Double
+    End Structure
+
+    'Variable Global
+    Public RM(3, 3) As Double
+    ''' <summary>
+    ''' These single instances live at module level, so every form reads and writes the same data,
+    ''' and a change made in one place is seen everywhere without being passed along.
+    ''' </summary>
+    Public SetChk As SetupChk
+    Public MType As Hstatic
+    Public GetPoint As TDPoint
+    Public MeshChk As MeshPlot
+    Public RadPot As RadCond
+    Public RadWav As RadWPlot
+    Public ImCtr As ImageCtr
+End Module

@@ -42,8 +42,8 @@ Partial Public Class Main_Form
             SRT = AK * RT
             SRZ = AK * RTZ
             Call RWAVE_R2(SRT, SRZ, GR, GI)
-            J0 = DJBES_R2(0, SRT)
-            J1 = DJBES_R2(1, SRT)
+            J0 = DJBES(0, SRT)
+            J1 = DJBES(1, SRT)
             GZ = New Complex(GR, -PI * Math.Exp(-SRZ) * J0)
             GT1 = New Complex(GI, PI * Math.Exp(-SRZ) * J1)
             ' The subtracted term is 1/(AK·distance to the image). With AK = 1, RT = 3 and RTZ = 4
@@ -106,8 +106,8 @@ Partial Public Class Main_Form
             SRT = AK * RT
             SRZ = AK * RTZ ' I and J are the source and the receiver
             Call RWAVE_R3(SRT, SRZ, GR, GI)
-            J0 = DJBES_R3(0, SRT)
-            J1 = DJBES_R3(1, SRT)
+            J0 = DJBES(0, SRT)
+            J1 = DJBES(1, SRT)
             GZ = New Complex(GR, -PI * Math.Exp(-SRZ) * J0)
             GT1 = New Complex(GI, PI * Math.Exp(-SRZ) * J1)
             GT3 = -GZ - (1 / Math.Sqrt(SRT * SRT + SRZ * SRZ))

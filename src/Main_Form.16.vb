@@ -49,8 +49,8 @@ Partial Public Class Main_Form
 
             ' PI is the form field, not Math.PI; while it is 0 the imaginary parts of BRWAVE and
             ' BRWAVE2 are 0.
-            BJ0 = DJBES_R4(0, AIKID)
-            BJ1 = DJBES_R4(1, AIKID)
+            BJ0 = DJBES(0, AIKID)
+            BJ1 = DJBES(1, AIKID)
 
             'BRWAVEでhankel関数を計算
             'ベッセル関数項であるφにコンプレックス関数を与える

@@ -140,7 +140,7 @@ Partial Public Class Main_Form
                         ' The 6 by 6 added mass of body i is copied for each wavelength l before
                         ' the call for the other body k.
                         ReDim AA(6, 6), BB(6, 6)
-                        For l = 1 To Wlength(0)
+                        For l As Integer = 1 To Wlength(0)
                             For j As Integer = 1 To 6
                                 For p As Integer = 1 To 6
                                     AA(j, p) = AddMass(i, l, j, p)

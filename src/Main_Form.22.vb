@@ -4,7 +4,6 @@ Imports Microsoft.Win32
 Partial Public Class Main_Form
     Inherits System.Windows.Forms.Form
 
-    Dim MXQ As Integer
 
     Sub ReadOffset(ByVal ModelNum)
 

@@ -6,7 +6,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class Main_Form
     Inherits System.Windows.Forms.Form
 
-    Dim i, j, m As Date
+    Dim i, j, m As Integer
 
     'define app and wbk as an Excel object 
 

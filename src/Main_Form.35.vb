@@ -173,14 +173,14 @@ Partial Public Class Main_Form
             ' together they do not begin at the same moment as am.
             Threading.Thread.Sleep(100)
 
-            ae.ZSWEEP2(ae.MXP, r, y, ac, u, v)
+            ae.ZSWEEP(ae.MXP, r, y, ac, u, v)
 
             If System.Numerics.Complex.Abs(y(1, 1)) < v Then ae.ErrorRcd = ae.ErrorRcd + Space(30) + "*** ERROR *** SIMULTANEOUS EQUATION FOR (SWAY, ROLL) WAS UNSOLVABLE" & vbCrLf & vbCrLf
         End Sub
 
         Public Sub ao()
             Threading.Thread.Sleep(200)
-            ae.ZSWEEP3(ae.MXP, r, z, ad, u, v)
+            ae.ZSWEEP(ae.MXP, r, z, ad, u, v)
 
             If System.Numerics.Complex.Abs(z(1, 1)) < v Then ae.ErrorRcd = ae.ErrorRcd + Space(30) + "*** ERROR *** SIMULTANEOUS EQUATION FOR (HEAVE) WAS UNSOLVABLE" & vbCrLf & vbCrLf
         End Sub

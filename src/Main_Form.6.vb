@@ -4,10 +4,11 @@ Partial Public Class Main_Form
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Forward recurrence for P and Q; state lives in SAVE(4,1..4), so call with N = 0, 1, 2, ...
+    ''' Forward recurrence for P and Q; state lives in SAVE(4,1..4) of the array given (Me.SAVE by default), so call with N = 0, 1, 2, ...
     ''' in order for one X. A skipped or repeated N builds on stale values.
     ''' </summary>
-    Sub PQCAL(ByVal N, ByVal X, ByRef PN, ByRef QN)
+    Sub PQCAL(ByVal N As Object, ByVal X As Object, ByRef PN As Object, ByRef QN As Object, Optional ByVal SAVE As Double(,) = Nothing)
+        If SAVE Is Nothing Then SAVE = Me.SAVE
         Dim PN0(2), PN1, QN0(2), QN1 As Double
         PN0(1) = SAVE(4, 1)
         PN0(2) = SAVE(4, 2)
@@ -47,6 +48,19 @@ Partial Public Class Main_Form
             SAVE(4, 3) = QN0(1)
             SAVE(4, 4) = QN0(2)
         End If
+    End Sub
+
+    ' The same recurrence on the state of the parallel chains R2..R4, each on its own SAVE_Rn.
+    Sub PQCAL_R2(ByVal N, ByVal X, ByRef PN, ByRef QN)
+        PQCAL(N, X, PN, QN, SAVE_R2)
+    End Sub
+
+    Sub PQCAL_R3(ByVal N, ByVal X, ByRef PN, ByRef QN)
+        PQCAL(N, X, PN, QN, SAVE_R3)
+    End Sub
+
+    Sub PQCAL_R4(ByVal N, ByVal X, ByRef PN, ByRef QN)
+        PQCAL(N, X, PN, QN, SAVE_R4)
     End Sub
 
     ''' <summary>

@@ -28,15 +28,15 @@ Partial Public Class Main_Form
         If (X - EPS <= 0) Then
             R = -Y
             XP1 = -EPS
-            Call EZE1Z_R2(R, XP1, H0, H1)
+            Call EZE1Z(R, XP1, H0, H1)
             R0 = H0
             R1 = 0.0
             '
         ElseIf (Y - EPS <= 0) Then
 
-            Call STRVE_R2(X, B2, B1)
-            R02 = DYBES_R2(0, X)
-            R12 = DYBES_R2(1, X)
+            Call STRVE(X, B2, B1)
+            R02 = DYBES(0, X)
+            R12 = DYBES(1, X)
             R0 = -PI05 * (B2 + R02)
             R1 = PI05 * (B1 + R12) - 1.0
             '
@@ -57,7 +57,7 @@ Partial Public Class Main_Form
             End If
 10:
             X1 = -X * X / 4.0
-            Call EZE1Z_R2(-Y, 0.0, RP, H1)
+            Call EZE1Z(-Y, 0.0, RP, H1)
             ' FNCAL_R2 keeps its sum in SAVE_R2 row 1, so it must be called with N = 0, 1, 2, ...
             ' in sequence.
             Call FNCAL_R2(0, Y, WK)
@@ -98,9 +98,9 @@ Partial Public Class Main_Form
                 If (DWT < 0.0000001) Then Exit For
             Next
 
-            Call STRVE_R2(X, B2, B1)
-            J0 = DJBES_R2(0, X) : R02 = DYBES_R2(0, X)
-            J1 = DJBES_R2(1, X) : R12 = DYBES_R2(1, X)
+            Call STRVE(X, B2, B1)
+            J0 = DJBES(0, X) : R02 = DYBES(0, X)
+            J1 = DJBES(1, X) : R12 = DYBES(1, X)
 
             XP1 = -Math.Exp(-Y)
             R0 = XP1 * (WP0 + PI05 * (R02 + B2 * R / X) + J0 * Math.Log((Y + R) / X))
@@ -124,8 +124,8 @@ Partial Public Class Main_Form
             Next
             ' Y > EPS here, so this division is finite.
             WQ0 = WQ0 / Y
-            Call STRVE_R2(X, B2, B1)
-            R02 = DYBES_R2(0, X) : R12 = DYBES_R2(1, X)
+            Call STRVE(X, B2, B1)
+            R02 = DYBES(0, X) : R12 = DYBES(1, X)
             XP1 = -1.0 * Math.Exp(-Y)
             R0 = XP1 * (WP0 + PI05 * (B2 + R02))
             R1 = XP1 * (WQ0 - PI05 * (B1 + R12) + 1.0)
@@ -143,7 +143,7 @@ Partial Public Class Main_Form
                 DWT = Math.Max(Math.Abs(WP1), Math.Abs(WQ1))
                 If (DWT < 0.0000001) Then Exit For
             Next
-            R02 = DYBES_R2(0, X) : R12 = DYBES_R2(1, X)
+            R02 = DYBES(0, X) : R12 = DYBES(1, X)
             XP3 = PI * Math.Exp(-Y)
             R0 = -XP3 * R02 - WP0 : R1 = XP3 * R12 + WQ0 * X
         End If

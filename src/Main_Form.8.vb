@@ -36,7 +36,7 @@ Partial Public Class Main_Form
 
         BS = -X * X / 4.0
 
-        EZE1Z_R3(-Y, 0.0, S1R0, S1R1)
+        EZE1Z(-Y, 0.0, S1R0, S1R1)
         ' FNCAL_R3 keeps its partial sums in SAVE_R3 row 1. The N = 0 call must run first to
         ' reset the sum, and the loop must then ask for N = 1, 2, ... in order with the same
         ' Y.
@@ -87,11 +87,11 @@ Partial Public Class Main_Form
             If (DITR < 0.0000001) Then Exit For
         Next
 
-        STRVE_R3(X, H0, H1)
-        DJ0 = DJBES_R3(0, X)
-        DY0 = DYBES_R3(0, X)
-        DJ1 = DJBES_R3(1, X)
-        DY1 = DYBES_R3(1, X)
+        STRVE(X, H0, H1)
+        DJ0 = DJBES(0, X)
+        DY0 = DYBES(0, X)
+        DJ1 = DJBES(1, X)
+        DY1 = DYBES(1, X)
         WEZ = -Exp(-Y)
         R0 = WEZ * (S0R0 + PI05 * (DY0 + H0 * Z / X) _
                 + DJ0 * Math.Log((Y + Z) / X))
@@ -121,8 +121,8 @@ Partial Public Class Main_Form
             If (DITR < 0.0000001) Then Exit For
         Next
 
-        DY0 = DYBES_R3(0, X)
-        DY1 = DYBES_R3(1, X)
+        DY0 = DYBES(0, X)
+        DY1 = DYBES(1, X)
         WEZ = PI * Exp(-Y)
         R0 = -WEZ * DY0 - S0R0
         R1 = WEZ * DY1 + S0R1 * X
@@ -131,15 +131,15 @@ Partial Public Class Main_Form
 100:
         XX = -Y
         YY = -DS
-        EZE1Z_R3(XX, YY, ER0, S1R1)
+        EZE1Z(XX, YY, ER0, S1R1)
         R0 = ER0
         R1 = 0.0
         Exit Sub
 
 101:
-        STRVE_R3(X, H0, H1)
-        DY0 = DYBES_R3(0, X)
-        DY1 = DYBES_R3(1, X)
+        STRVE(X, H0, H1)
+        DY0 = DYBES(0, X)
+        DY1 = DYBES(1, X)
         R0 = -PI05 * (H0 + DY0)
         R1 = PI05 * (H1 + DY1) - 1
         Exit Sub
@@ -164,9 +164,9 @@ Partial Public Class Main_Form
         ' This divides the whole imaginary sum, including the K = 0 term.
         S0R1 = S0R1 / Y
 
-        STRVE_R3(X, H0, H1)
-        DY0 = DYBES_R3(0, X)
-        DY1 = DYBES_R3(1, X)
+        STRVE(X, H0, H1)
+        DY0 = DYBES(0, X)
+        DY1 = DYBES(1, X)
         WEZ = -1 * Exp(-Y)
         R0 = WEZ * (S0R0 + PI05 * (H0 + DY0))
         R1 = WEZ * (S0R1 - PI05 * (H1 + DY1) + 1)

@@ -28,7 +28,7 @@ L_100:
         '
         YM = -Y
         WSM = -WS
-        Call EZE1Z_R4(YM, WSM, E_R, E_I)
+        Call EZE1Z(YM, WSM, E_R, E_I)
         '
         R0 = E_R
         R1 = 0.0#
@@ -38,9 +38,9 @@ L_100:
 L_200:
         ' Y=0の場合
         '
-        Call STRVE_R4(X, I0_R, I1_R)
-        DY = DYBES_R4(0, X)
-        DY1 = DYBES_R4(1, X)
+        Call STRVE(X, I0_R, I1_R)
+        DY = DYBES(0, X)
+        DY1 = DYBES(1, X)
         '
         R0 = -PI05 * (I0_R + DY)
         R1 = PI05 * (I1_R + DY1) - 1.0#
@@ -59,7 +59,7 @@ L_300:
         ' Y>1.7X かつ X<7.5 のときXに関する無限級数を計算
         '
         WSX = -X * X / 4.0#
-        Call EZE1Z_R4(-Y, 0.0#, EZ_R, E_I)
+        Call EZE1Z(-Y, 0.0#, EZ_R, E_I)
         ' FNCAL carries its sum between calls, so the calls must run N=0, then 1, 2, 3 in order
         ' with no skips.
         Call FNCAL_R4(0, Y, FY)
@@ -110,12 +110,12 @@ L_400:
             '
         Next M
         '
-        Call STRVE_R4(X, I0_R, I1_R)
+        Call STRVE(X, I0_R, I1_R)
         '
-        DJ = DJBES_R4(0, X)
-        DY = DYBES_R4(0, X)
-        DJ1 = DJBES_R4(1, X)
-        DY1 = DYBES_R4(1, X)
+        DJ = DJBES(0, X)
+        DY = DYBES(0, X)
+        DJ1 = DJBES(1, X)
+        DY1 = DYBES(1, X)
         '
         EM = -Exp(-Y)
         ' The logarithm needs X>0, which holds because this branch has X>1e-10.
@@ -148,8 +148,8 @@ L_500:
             '
         Next M
         '
-        DY = DYBES_R4(0, X)
-        DY1 = DYBES_R4(1, X)
+        DY = DYBES(0, X)
+        DY1 = DYBES(1, X)
         EM = PI * Exp(-Y)
         '
         R0 = -EM * DY - Z0_R
@@ -179,9 +179,9 @@ L_700:
         ' The division is by Y, which is above 1e-10 in this branch.
         Z0_I = Z0_I / Y
         '
-        Call STRVE_R4(X, I0_R, I1_R)
-        DY = DYBES_R4(0, X)
-        DY1 = DYBES_R4(1, X)
+        Call STRVE(X, I0_R, I1_R)
+        DY = DYBES(0, X)
+        DY1 = DYBES(1, X)
         EM = -1.0 * Exp(-Y)
         '
         R0 = EM * (Z0_R + PI05 * (I0_R + DY))

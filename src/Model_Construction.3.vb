@@ -3,11 +3,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Model_Construction
     Inherits System.Windows.Forms.Form
 
-    Private XQ() As Double
-    Private YQ() As Double
-    Private ZQ() As Double
-    Private L(,) As Double
-    Dim PI As Double
 
     Private Sub Header_FileList(ByVal View0)
 

@@ -2,16 +2,8 @@ Imports System.Math
 Partial Public Class Model_Construction
     Inherits System.Windows.Forms.Form
 
-    Dim YP() As Double
-    Dim ZP() As Double
-    Dim DS() As Double
-    Dim VNDS(,) As Double
-    Dim MXP, MXQ As Integer
-    Dim PI2 As Double
-    Dim PI05 As Double
-    Dim LEN, BRD, VOL, WAREA, CB, CW As Double
 
-    Private Sub Hull_Pt(ByVal t, ByVal g, ByVal b, ByVal XRotate, ByVal YRotate, ByVal ZRotate, ByVal XYZskala, ByVal GridZoom)
+    Private Sub Hull_Pt(ByVal t, ByVal g, ByVal b, Optional ByVal XRotate = 0, Optional ByVal YRotate = 0, Optional ByVal ZRotate = 0, Optional ByVal XYZskala = 1.0#, Optional ByVal GridZoom = 1.0#)
         ' Arguments are degrees added to a fixed 45/25/15 view.
         XRotate = (45 + XRotate) * PI / 180
         YRotate = (25 + YRotate) * PI / 180
@@ -68,7 +60,6 @@ Partial Public Class Model_Construction
         Dist = Sqrt((X - A) ^ 2 + (Y - B) ^ 2 + (Z - C) ^ 2)
         Return Dist
     End Function
-    Dim KXX, KYY, KZZ, OG, GML, GMB, AWLVOL, RNON, DNON As Double
     Private Sub ELLIP_MESH()
         Dim AREA, XCG, YCG, ZCG, NSUP, NINF, KSUP, KINF, PR21, PR22, RJ(), X1, X2, X3, Y1, Y2, Y3, Z1, Z2, Z3, P2X, P2Y, P2Z, PRX, PRY, PRZ, X4, X5, X6, Y4, Y5, Y6, Z4, Z5, Z6,
         P1, P2, P3, P4, P5, P6, SD1, SD2, SD3, DETA, DETB, DETC, X7, Y7, Z7, R1(), R2(), R3() As Double

@@ -591,7 +591,7 @@ Repeating:
             Next
             sb.AppendLine("End_Direction")
 
-            objWriter.Write(sb.ToString())
+            objWriter.Write(CrLfText(sb.ToString()))
 
         End Using
 
@@ -625,7 +625,7 @@ Repeating:
             sb.AppendLine(SetChk.Title(4) & " " & SetChk.Status(4))
             sb.AppendLine("Interaction" & " " & SetChk.Sel_Inter)
 
-            objWriter.Write(sb.ToString())
+            objWriter.Write(CrLfText(sb.ToString()))
 
         End Using
         sb.Clear()

@@ -185,7 +185,7 @@ Partial Public Class Execution_Result
             WriteString.AppendLine("BodyNum: " + CStr(ImCtr.Bnum))
             WriteString.AppendLine("WaveLengthNumber: " + CStr(ImCtr.WLgt))
             WriteString.AppendLine("WaveAngNumber: " + CStr(ImCtr.WAng))
-            writer.Write(WriteString.ToString)
+            writer.Write(CrLfText(WriteString.ToString()))
         End Using
         WriteString.Clear()
 

@@ -51,7 +51,7 @@ Partial Public Class Main_Form
                     sBuilder.AppendLine()
                 End If
             Next
-            Output.Write(sBuilder.ToString())
+            Output.Write(CrLfText(sBuilder.ToString()))
         End Using
         ' The same builder is reused for the damping file, so it must be emptied here or the force
         ' text would be repeated in that file.
@@ -84,7 +84,7 @@ Partial Public Class Main_Form
                     sBuilder.AppendLine()
                 End If
             Next
-            Output.Write(sBuilder.ToString())
+            Output.Write(CrLfText(sBuilder.ToString()))
         End Using
         sBuilder.Clear()
     End Sub
@@ -279,7 +279,7 @@ Partial Public Class Main_Form
 
             sBuilder.AppendLine("Interaction " & SetChk.Sel_Inter)
 
-            Output.Write(sBuilder.ToString())
+            Output.Write(CrLfText(sBuilder.ToString()))
         End Using
 
         sBuilder.Clear()

@@ -39,7 +39,7 @@ Partial Public Class Main_Form
                 FTotPhs = Math.Atan2(SingForceTot.Imaginary(), SingForceTot.Real())
                 S.AppendLine(Wlength(i) & " " & Damping(Bn, i, 3, 3) & " " & SingDampMor(Bn, i) & " " & FDiff & " " & FDiffMag & " " & FDiffPhs & " " & FMorMag & " " & FMorPhs & " " & FTotMag & " " & FTotPhs)
             Next
-            objWriter.Write(S.ToString())
+            objWriter.Write(CrLfText(S.ToString()))
         End Using
         ' The builder is reused, so it must be cleared here or the interaction file would also
         ' hold the single-body rows.
@@ -65,7 +65,7 @@ Partial Public Class Main_Form
                 FTotPhs = Math.Atan2(SingForceTot.Imaginary(), SingForceTot.Real())
                 S.AppendLine(Wlength(i) & " " & Damping(Bn, i, 3, 3) & " " & TotDampMor(Bn, i) & " " & FDiff & " " & FDiffMag & " " & FDiffPhs & " " & FMorMag & " " & FMorPhs & " " & FTotMag & " " & FTotPhs)
             Next
-            objWriter.Write(S.ToString())
+            objWriter.Write(CrLfText(S.ToString()))
         End Using
         S.Clear()
     End Sub
@@ -88,7 +88,7 @@ Partial Public Class Main_Form
             For j = 1 To Wlength(0)
                 S.AppendLine(Wlength(j) & " " & ReData(I, j, 1) & " " & ReData(I, j, 2) & " " & ReData(I, j, 3) & " " & ReData(I, j, 4) & " " & ReData(I, j, 5) & " " & ReData(I, j, 6))
             Next
-            objWriter.Write(S.ToString())
+            objWriter.Write(CrLfText(S.ToString()))
         End Using
         S.Clear()
     End Sub

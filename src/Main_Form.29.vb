@@ -41,7 +41,7 @@ Partial Public Class Main_Form
 
 
             Next
-            W.Write(SB.ToString())
+            W.Write(CrLfText(SB.ToString()))
         End Using
         ' The builder is reused for the force file, so it is cleared here. Without this, the
         ' motion table would be repeated at the top of the second file.
@@ -59,7 +59,7 @@ Partial Public Class Main_Form
                 Next
                 SB.AppendLine()
             Next
-            W.Write(SB.ToString())
+            W.Write(CrLfText(SB.ToString()))
         End Using
         SB.Clear()
     End Sub
@@ -248,7 +248,7 @@ Partial Public Class Main_Form
                     Next
                 End If
             Next
-            Wr.Write(SB.ToString())
+            Wr.Write(CrLfText(SB.ToString()))
         End Using
         SB.Clear()
     End Sub

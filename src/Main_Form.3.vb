@@ -363,7 +363,7 @@ numberLoop:
                 objReader.AppendLine(SetChk.Title(2) & " " & SetChk.Status(2))
                 objReader.AppendLine(SetChk.Title(3) & " " & SetChk.Status(3))
                 objReader.AppendLine(SetChk.Title(4) & " " & SetChk.Status(4))
-                writer.Write(objReader.ToString)
+                writer.Write(CrLfText(objReader.ToString()))
             End Using
             objReader.Clear()
             ComboB_Model_Sel.Text = Nothing

@@ -216,7 +216,7 @@ Partial Public Class Model_Construction
                 Next
                 .AppendLine("End_NormalVector")
             End With
-            saveMesh.Write(StringbuilderDefine_Mesh.ToString())
+            saveMesh.Write(CrLfText(StringbuilderDefine_Mesh.ToString()))
         End Using
         StringbuilderDefine_Mesh.Clear()
 
@@ -257,7 +257,7 @@ Partial Public Class Model_Construction
 
                 .AppendLine("All Number Already non-dimensional except Initial_Surge_Position and Initial_Sway_Position")
             End With
-            SaveHydrostatic.Write(StringbuilderDefine_hydro.ToString())
+            SaveHydrostatic.Write(CrLfText(StringbuilderDefine_hydro.ToString()))
         End Using
         StringbuilderDefine_hydro.Clear()
 
@@ -300,7 +300,7 @@ Partial Public Class Model_Construction
 
                 .AppendLine("Interaction " & SetChk.Sel_Inter)
             End With
-            vSettingProj.Write(SettingProj.ToString)
+            vSettingProj.Write(CrLfText(SettingProj.ToString()))
         End Using
         SettingProj.Clear()
 

@@ -108,4 +108,11 @@ Module Module1
     Public RadPot As RadCond
     Public RadWav As RadWPlot
     Public ImCtr As ImageCtr
+    ''' <summary>
+    ''' The text with every line ending made CR LF: the program's readers split lines on CR, while
+    ''' AppendLine and WriteLine end lines with LF alone under Mono.
+    ''' </summary>
+    Public Function CrLfText(ByVal Text As String) As String
+        Return Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
+    End Function
 End Module

@@ -124,7 +124,7 @@ Public Class TheoriticalModel
 
                     sb.AppendLine(List_ModelData.Items(i - 1).SubItems(1).Text & " " & List_ModelData.Items(i - 1).SubItems(2).Text & " " & List_ModelData.Items(i - 1).SubItems(3).Text)
 
-                    outputFile.Write(sb.ToString)
+                    outputFile.Write(CrLfText(sb.ToString()))
                 End Using
                 sb.Clear()
             End If
@@ -273,7 +273,7 @@ Public Class TheoriticalModel
             sb.AppendLine(SetChk.Title(3) & " " & (SetChk.Status(3)))
             sb.AppendLine(SetChk.Title(4) & " " & (SetChk.Status(4)))
             sb.AppendLine("Interaction " & (SetChk.Sel_Inter))
-            outputFile.Write(sb.ToString)
+            outputFile.Write(CrLfText(sb.ToString()))
         End Using
         sb.Clear()
         Main_Form.MatheModelInfor()

@@ -54,7 +54,7 @@ Public Class UpdateHydrostatic
             writingfile.AppendLine("Heading_Angle: " & HeadAngle.Text)
             writingfile.AppendLine(MType.MName)
             writingfile.AppendLine("All Number Already non-dimensional except Initial_Surge_Position and Initial_Sway_Position")
-            writer.Write(writingfile.ToString)
+            writer.Write(CrLfText(writingfile.ToString()))
         End Using
         writingfile.Clear()
         Main_Form.Arrangement_List()

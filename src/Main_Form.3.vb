@@ -311,7 +311,7 @@ numberLoop:
             UpdateHydrostatic.Post_Sway.Text = TextNumber(wordArray, 1)
             wordArray = PartString(17).Split
             UpdateHydrostatic.HeadAngle.Text = TextNumber(wordArray, 1)
-            MType.MName = PartString(18)
+            MType.MName = PartString(18).Trim()
             UpdateHydrostatic.Show()
         End If
     End Sub
@@ -357,12 +357,13 @@ numberLoop:
             '--Write Label and Data--
             objReader = New System.Text.StringBuilder
             Using writer As New StreamWriter(FileDirM)
-                ' ProjStat holds four lines, each a title and its status separated by one space.
+                ' ProjStat holds five lines, each a title and its status separated by one space.
                 ' It is rewritten so the new model count is kept.
                 objReader.AppendLine(SetChk.Title(1) & " " & SetChk.Status(1))
                 objReader.AppendLine(SetChk.Title(2) & " " & SetChk.Status(2))
                 objReader.AppendLine(SetChk.Title(3) & " " & SetChk.Status(3))
                 objReader.AppendLine(SetChk.Title(4) & " " & SetChk.Status(4))
+                objReader.AppendLine("Interaction " & SetChk.Sel_Inter)
                 writer.Write(CrLfText(objReader.ToString()))
             End Using
             objReader.Clear()

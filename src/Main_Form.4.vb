@@ -166,7 +166,7 @@ Partial Public Class Main_Form
         End If
     End Sub
 
-    Private Sub Exe_Result()
+    Private Sub Exe_Result() Handles Btn_ViewResult.Click, ReadResult.Click
         Dim chk As Int32 = 1
         ' Results also need Status(4) above zero, and Status(3) = 4 passes here although the start
         ' checks reject it.

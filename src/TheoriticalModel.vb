@@ -262,7 +262,6 @@ Public Class TheoriticalModel
             My.Computer.FileSystem.DeleteFile(NewSave)
         End If
 
-        SetChk.Status(2) = 1
         Dim sb As New System.Text.StringBuilder
 
         ' ProjStat holds one "Title Status" line for each of entries 1 to 4, then the interaction

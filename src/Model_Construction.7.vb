@@ -72,6 +72,7 @@ Partial Public Class Model_Construction
         DNON = Pont_Len ^ 2 / WAREA
         AWLVOL = WAREA * Pont_Len / VOL
 
+        LEN = Pont_Len
         BRD = Pont_Rad.Text : BRD = BRD * 2
 
 

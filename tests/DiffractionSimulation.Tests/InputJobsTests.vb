@@ -55,6 +55,7 @@ Public Class InputJobsTests
                    Assert.NotNull(m.MainFormDraw.Image)
                    Project.SaveCylinder(m)
                    m.SEMI_SUB.Checked = True
+                   m.EXP_DATA.Checked = False
                    Project.SaveModel(m, "0", "0")
                    m.Shiphull.Checked = True
                    m.Ship_OffSFile.Text = offsets : m.Ship_PanelFile.Text = panels
@@ -69,6 +70,7 @@ Public Class InputJobsTests
                    Assert.Equal({"Model 1", "Model 2", "Model 3", "Model 4"}, main.ComboB_Model_Sel.Items.Cast(Of String)())
                    Assert.Equal("Mesh_Information: 32", Lines(folder, "Model_1", "MeshInfor")(4 + 45))
                    Assert.Equal("Model_Number 4", Lines(folder, "General", "ProjStat")(0))
+                   Assert.Equal({"Length: 0.4765", "Semi-Submersible"}, Lines(folder, "Model_3", "Hydrostatic").Where(Function(l, i) i = 0 Or i = 18))
                    Dim ship = Lines(folder, "Model_4", "Hydrostatic")
                    Assert.Equal({"Length: 40", "Breadth: 20"}, ship.Take(2))
                    Assert.Equal("Volume: 4000", ship(10))
@@ -136,6 +138,8 @@ Public Class InputJobsTests
                                 "With Hydrodynamic Interaction Calculation", main.MathModelInfor.Text)
                    Assert.Equal("2.5 8 1.5", Lines(folder, "Model_2", "ViscousData")(1))
                    Assert.Equal({"Theory_Sel 2", "Calculation_Status 0", "Interaction 1"}, Lines(folder, "General", "ProjStat").Skip(2).Take(3))
+                   Project.Insert("Mathematical Model")
+                   Assert.Equal({"2", "2.5", "8", "1.5"}, MyProject.Forms.TheoriticalModel.List_ModelData.Items(1).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))
                    Project.CloseAll()
                End Sub)
     End Sub

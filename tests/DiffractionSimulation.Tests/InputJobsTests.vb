@@ -21,9 +21,7 @@ Public Class InputJobsTests
                    Assert.Empty(main.ComboB_Model_Sel.Items)
                    Assert.Equal("No Mathematical Model Selected", main.MathModelInfor.Text)
 
-                   Dim m = Project.OpenModels()
-                   Project.SaveEllipsoid(m)
-                   m.Btm_CloseForm.PerformClick()
+                   Project.AddModels(Sub(m) Project.SaveEllipsoid(m))
                    Project.AddWaves({"2", "1"}, {"0", "90", "180"})
                    Project.ChooseTheory(morison:=True)
 
@@ -113,10 +111,7 @@ Public Class InputJobsTests
         UI.Run(Sub()
                    Dim folder = Project.NewFolder()
                    Dim main = Project.Start(folder)
-                   Dim m = Project.OpenModels()
-                   Project.SaveEllipsoid(m)
-                   Project.SaveCylinder(m, sway:="3")
-                   m.Btm_CloseForm.PerformClick()
+                   Project.AddModels(Sub(m) Project.SaveEllipsoid(m), Sub(m) Project.SaveCylinder(m, sway:="3"))
                    Project.ChooseTheory()
                    Assert.Equal("Diffraction Potential Theory Without Damping Correction", main.MathModelInfor.Text)
                    Assert.Equal({"Theory_Sel 1", "Calculation_Status 0", "Interaction 0"}, Lines(folder, "General", "ProjStat").Skip(2).Take(3))
@@ -148,9 +143,7 @@ Public Class InputJobsTests
     Sub PreExecuteCheckListsWhatIsMissingAndEnablesRunWhenComplete()
         UI.Run(Sub()
                    Dim main = Project.Start(Project.NewFolder())
-                   Dim m = Project.OpenModels()
-                   Project.SaveEllipsoid(m)
-                   m.Btm_CloseForm.PerformClick()
+                   Project.AddModels(Sub(m) Project.SaveEllipsoid(m))
                    Project.ChooseTheory()
                    Dim missing = Project.Answer("OK", Sub() Project.Insert("Pre-Execute Check List"))
                    Assert.Contains("Wave Data is no given by user", missing)
@@ -169,10 +162,7 @@ Public Class InputJobsTests
         UI.Run(Sub()
                    Dim folder = Project.NewFolder()
                    Dim main = Project.Start(folder)
-                   Dim m = Project.OpenModels()
-                   Project.SaveEllipsoid(m)
-                   Project.SaveCylinder(m, sway:="3")
-                   m.Btm_CloseForm.PerformClick()
+                   Project.AddModels(Sub(m) Project.SaveEllipsoid(m), Sub(m) Project.SaveCylinder(m, sway:="3"))
                    Project.ChooseTheory(interaction:=True)
 
                    main.ComboB_Model_Sel.SelectedItem = "Model 2"
@@ -217,10 +207,7 @@ Public Class InputJobsTests
     Sub CheckMeshAndCheckArrangementDrawTheBodies()
         UI.Run(Sub()
                    Dim main = Project.Start(Project.NewFolder())
-                   Dim m = Project.OpenModels()
-                   Project.SaveEllipsoid(m)
-                   Project.SaveCylinder(m, sway:="3")
-                   m.Btm_CloseForm.PerformClick()
+                   Project.AddModels(Sub(m) Project.SaveEllipsoid(m), Sub(m) Project.SaveCylinder(m, sway:="3"))
 
                    main.ComboB_Model_Sel.SelectedItem = "Model 2"
                    main.Btn_Mesh.PerformClick()

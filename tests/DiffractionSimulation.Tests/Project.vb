@@ -48,6 +48,15 @@ Friend Module Project
         Return MyProject.Forms.Model_Construction
     End Function
 
+    ''' <summary>Opens Model_Construction, saves each body given, then Save Model and Close.</summary>
+    Sub AddModels(ParamArray saves As Action(Of Model_Construction)())
+        Dim m = OpenModels()
+        For Each save In saves
+            save(m)
+        Next
+        m.Btm_CloseForm.PerformClick()
+    End Sub
+
     ''' <summary>Generates and saves an ellipsoid (half axes x, y, z; x by z panels).</summary>
     Sub SaveEllipsoid(m As Model_Construction, Optional x As String = "1.0", Optional y As String = "0.5", Optional z As String = "0.4",
                       Optional xPanels As String = "8", Optional zPanels As String = "4", Optional surge As String = "0", Optional sway As String = "0")

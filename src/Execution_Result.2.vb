@@ -94,6 +94,14 @@ Partial Public Class Execution_Result
         Next I
     End Sub
 
+    ''' <summary>
+    ''' Fills HNR_Radia and HNR_WExi for model Bn from its HaskindNewman file, and TableTitle(1..6)
+    ''' from its title line.
+    ''' </summary>
+    Private Sub Read_HaskindNewmanResult(ByVal Bn, ByRef TableTitle)
+        Read_HaskindNewmanFile(FolderAdd & "\Model_" & Bn & "\HaskindNewman", Bn, Wlength(0), WAng(0), HNR_Radia, HNR_WExi, TableTitle)
+    End Sub
+
     Private Sub Start_Func_Control()
 
         'Show Structure-List

@@ -97,6 +97,27 @@ Partial Public Class Execution_Result
         End If
     End Sub
 
+    ''' <summary>
+    ''' Reads model Bn's pressure per panel at the chosen wave length and heading (ImCtr.WLgt,
+    ''' ImCtr.WAng) into PresDistX..N(Bn, panel), and returns the panel count in PanNum.
+    ''' </summary>
+    Private Sub Read_PressureDist(ByVal Bn, ByRef PanNum)
+        Dim FileAdd As String = FolderAdd & "\Model_" & Bn & "\PressureDist\" & ImCtr.WLgt & "_" & ImCtr.WAng
+        Dim SR As New StreamReader(FileAdd)
+        Dim Line() As String = SR.ReadToEnd().Split(vbCr)
+        SR.Close()
+        PanNum = TextNumber(Line(0).Split(), 1)
+        ReDim PresDistX(SetChk.Status(1), PanNum), PresDistY(SetChk.Status(1), PanNum), PresDistZ(SetChk.Status(1), PanNum), PresDistN(SetChk.Status(1), PanNum)
+        For K As Integer = 1 To PanNum
+            ' Data rows start at line 3: panel number, then real and imaginary parts of X, Y, Z, N.
+            Dim Val() As String = Line(2 + K).Split()
+            PresDistX(Bn, K) = New Complex(CDbl(TextNumber(Val, 1)), CDbl(TextNumber(Val, 2)))
+            PresDistY(Bn, K) = New Complex(CDbl(TextNumber(Val, 3)), CDbl(TextNumber(Val, 4)))
+            PresDistZ(Bn, K) = New Complex(CDbl(TextNumber(Val, 5)), CDbl(TextNumber(Val, 6)))
+            PresDistN(Bn, K) = New Complex(CDbl(TextNumber(Val, 7)), CDbl(TextNumber(Val, 8)))
+        Next
+    End Sub
+
     Private Sub ChkImageCond(ByRef Bn, ByRef WLN, ByRef WAN)
         Dim Record As String
         Dim Rec_In() As String
@@ -208,12 +229,12 @@ ImageStoreAvailable:
         ' cycle.
         Lambda = ((Wlength(ImCtr.WLgt) * 2 * PI) / (9.81)) ^ 0.5
 
-        ImCtr.MoveVal(1) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 1) * HRat * Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 1))
-        ImCtr.MoveVal(2) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 2) * HRat * Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 2))
-        ImCtr.MoveVal(3) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 3) * HRat * Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 3))
-        ImCtr.RotVal(1) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 4) * ((2 * PI / Wlength(ImCtr.WLgt)) * HRat) * (Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 4)))
-        ImCtr.RotVal(2) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 5) * ((2 * PI / Wlength(ImCtr.WLgt)) * HRat) * (Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 5)))
-        ImCtr.RotVal(3) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 6) * ((2 * PI / Wlength(ImCtr.WLgt)) * HRat) * (Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 6)))
+        ImCtr.MoveVal(1) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 1) * HRat * Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 1) * PI / 180)
+        ImCtr.MoveVal(2) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 2) * HRat * Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 2) * PI / 180)
+        ImCtr.MoveVal(3) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 3) * HRat * Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 3) * PI / 180)
+        ImCtr.RotVal(1) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 4) * ((2 * PI / Wlength(ImCtr.WLgt)) * HRat) * (Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 4) * PI / 180))
+        ImCtr.RotVal(2) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 5) * ((2 * PI / Wlength(ImCtr.WLgt)) * HRat) * (Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 5) * PI / 180))
+        ImCtr.RotVal(3) = MOTAMP(Bn, ImCtr.WLgt, ImCtr.WAng, 6) * ((2 * PI / Wlength(ImCtr.WLgt)) * HRat) * (Cos(Ti / Lambda * 2 * PI + MOTPHA(Bn, ImCtr.WLgt, ImCtr.WAng, 6) * PI / 180))
     End Sub
 
     Private Sub PresDist_Video(ByVal BN, ByVal Pnum, ByVal Ti)

@@ -285,6 +285,110 @@ Partial Public Class Main_Form
         sBuilder.Clear()
     End Sub
 
+    ''' <summary>
+    ''' Writes each body's result files in the layout their readers parse: line 0 a header, then
+    ''' for each block a heading line, a title line, its rows and a blank line; token 0 of a row
+    ''' is its label. The pressure per panel goes into Model_n\PressureDist, a file for each wave
+    ''' length and heading.
+    ''' </summary>
+    Private Sub WriteResult()
+        ' Rows of AddDamp and EnergyChk, in the order their readers take them.
+        Dim Pairs(,) As Integer = {{1, 1}, {1, 5}, {5, 1}, {5, 5}, {2, 2}, {2, 4}, {4, 2}, {4, 4}, {3, 3}, {6, 6}}
+        Dim SB As New StringBuilder()
+        For Bn As Integer = 1 To SetChk.Status(1)
+            'Motion and exciting force, amplitude and phase (deg), a block for each heading
+            For Each FileName As String In {"MotionResult", "ForceResult"}
+                SB.AppendLine("WaveLgtNo: " & Wlength(0) & " WaveAngletNo: " & WAng(0))
+                For Iwa As Integer = 1 To WAng(0)
+                    SB.AppendLine("Angle: " & WAng(Iwa))
+                    SB.AppendLine("WaveLength Surge(Amp) Surge(Phase) Sway(Amp) Sway(Phase) Heave(Amp) Heave(Phase) Roll(Amp) Roll(Phase) Pitch(Amp) Pitch(Phase) Yaw(Amp) Yaw(Phase)")
+                    For IL As Integer = 1 To Wlength(0)
+                        SB.Append(Wlength(IL))
+                        For M As Integer = 1 To 6
+                            If FileName = "MotionResult" Then
+                                SB.Append(" " & MOTAMP(Bn, IL, Iwa, M) & " " & MOTPHA(Bn, IL, Iwa, M))
+                            Else
+                                SB.Append(" " & FORAMP(Bn, IL, Iwa, M) & " " & FORPHA(Bn, IL, Iwa, M))
+                            End If
+                        Next
+                        SB.AppendLine()
+                    Next
+                    SB.AppendLine()
+                Next
+                WriteResultFile(Bn, FileName, SB)
+            Next
+
+            'Drift force on the fixed and on the free body, a block for each heading
+            SB.AppendLine("WaveLgtNo: " & Wlength(0) & " WaveAngletNo: " & WAng(0))
+            For Iwa As Integer = 1 To WAng(0)
+                SB.AppendLine("Angle: " & WAng(Iwa))
+                SB.AppendLine("WaveLength Fixed(X) Fixed(Y) Fixed(MZ) Free(X) Free(Y) Free(MZ)")
+                For IL As Integer = 1 To Wlength(0)
+                    SB.AppendLine(Wlength(IL) & " " & Drift_Fix(Bn, IL, Iwa, 1) & " " & Drift_Fix(Bn, IL, Iwa, 2) & " " & Drift_Fix(Bn, IL, Iwa, 3) & " " & Drift_Free(Bn, IL, Iwa, 1) & " " & Drift_Free(Bn, IL, Iwa, 2) & " " & Drift_Free(Bn, IL, Iwa, 3))
+                Next
+                SB.AppendLine()
+            Next
+            WriteResultFile(Bn, "DriftForce", SB)
+
+            'Added mass and damping, and the energy check, a block of ten pairs for each wave length
+            For Each FileName As String In {"AddDamp", "EnergyChk"}
+                SB.AppendLine("WaveLgtNo: " & Wlength(0))
+                For IL As Integer = 1 To Wlength(0)
+                    SB.AppendLine("WaveLength: " & Wlength(IL))
+                    If FileName = "AddDamp" Then SB.AppendLine("Added_Mass Damping") Else SB.AppendLine("Pressure_Damping Energy_Damping Error(%)")
+                    For P As Integer = 0 To 9
+                        Dim I As Integer = Pairs(P, 0), J As Integer = Pairs(P, 1)
+                        If FileName = "AddDamp" Then
+                            SB.AppendLine("(" & I & "," & J & ") " & AddMass(Bn, IL, I, J) & " " & Damping(Bn, IL, I, J))
+                        Else
+                            SB.AppendLine("(" & I & "," & J & ") " & Chk_Pres(Bn, IL, I, J) & " " & Chk_Ener(Bn, IL, I, J) & " " & Chk_Err(Bn, IL, I, J))
+                        End If
+                    Next
+                    SB.AppendLine()
+                Next
+                WriteResultFile(Bn, FileName, SB)
+            Next
+
+            'Haskind-Newman relation, a block of six modes for each wave length and heading
+            SB.AppendLine("WaveLgtNo: " & Wlength(0) & " WaveAngletNo: " & WAng(0))
+            For IL As Integer = 1 To Wlength(0)
+                For Iwa As Integer = 1 To WAng(0)
+                    SB.AppendLine("WaveLength: " & Wlength(IL) & " Angle: " & WAng(Iwa))
+                    SB.AppendLine("Mode Exciting_Force Haskind(Re) Haskind(Im) Pressure(Re) Pressure(Im)")
+                    For M As Integer = 1 To 6
+                        SB.AppendLine(M & " " & HNR_Radia(Bn, IL, Iwa, M).Real & " " & HNR_Radia(Bn, IL, Iwa, M).Imaginary & " " & HNR_WExi(Bn, IL, Iwa, M).Real & " " & HNR_WExi(Bn, IL, Iwa, M).Imaginary)
+                    Next
+                    SB.AppendLine()
+                Next
+            Next
+            WriteResultFile(Bn, "HaskindNewman", SB)
+
+            'Pressure on each panel from the four symmetry parts
+            Dim PanNo As Integer = Model_PanNumber(Bn)
+            For IL As Integer = 1 To Wlength(0)
+                For Iwa As Integer = 1 To WAng(0)
+                    SB.AppendLine("PanelNo: " & PanNo & " WaveLength: " & Wlength(IL) & " Angle: " & WAng(Iwa))
+                    SB.AppendLine()
+                    SB.AppendLine("Panel X(Re) X(Im) Y(Re) Y(Im) Z(Re) Z(Im) N(Re) N(Im)")
+                    For K As Integer = 1 To PanNo
+                        SB.AppendLine(K & " " & PresDistX(Bn, IL, Iwa, K).Real & " " & PresDistX(Bn, IL, Iwa, K).Imaginary & " " & PresDistY(Bn, IL, Iwa, K).Real & " " & PresDistY(Bn, IL, Iwa, K).Imaginary & " " & PresDistZ(Bn, IL, Iwa, K).Real & " " & PresDistZ(Bn, IL, Iwa, K).Imaginary & " " & PresDistN(Bn, IL, Iwa, K).Real & " " & PresDistN(Bn, IL, Iwa, K).Imaginary)
+                    Next
+                    WriteResultFile(Bn, "PressureDist\" & IL & "_" & Iwa, SB)
+                Next
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Writes the builder's text to Model_n\FileName, replacing any earlier file, and empties the builder.</summary>
+    Private Sub WriteResultFile(ByVal Bn As Integer, ByVal FileName As String, ByVal SB As StringBuilder)
+        Dim sPath As String = FolderAdd & "\Model_" & Bn & "\" & FileName
+        If My.Computer.FileSystem.FileExists(sPath) Then My.Computer.FileSystem.DeleteFile(sPath)
+        Using Output As New StreamWriter(sPath)
+            Output.Write(CrLfText(SB.ToString()))
+        End Using
+        SB.Clear()
+    End Sub
+
     Private Sub Read_ViscData(ByVal ModelNum) 'Sub for read viscous data;
         Dim FileStrReader As StreamReader
         Dim sPath As String = FolderAdd + "\Model_" & ModelNum & "\ViscousData"

@@ -66,11 +66,14 @@ Partial Public Class Main_Form
                 End If
             End If
             If Export_AccChk.Checked = True Then
+                ' The energy check writes two sheets, energy relation and Haskind-Newman, so it
+                ' counts twice.
                 shcount = shcount + 1
                 If shcount > 3 Then
                     App.Worksheets.Add()
-                    ' The energy check writes two sheets, energy relation and Haskind-Newman, so
-                    ' two are added.
+                End If
+                shcount = shcount + 1
+                If shcount > 3 Then
                     App.Worksheets.Add()
                 End If
             End If
@@ -159,6 +162,14 @@ Partial Public Class Main_Form
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Fills HNR_Radia and HNR_WExi for model Bn from its HaskindNewman file, and TableTitle(1..6)
+    ''' from its title line.
+    ''' </summary>
+    Private Sub Read_HaskindNewmanResult(ByVal Bn, ByRef TableTitle)
+        Read_HaskindNewmanFile(FolderAdd & "\Model_" & Bn & "\HaskindNewman", Bn, Wlength(0), WAng(0), HNR_Radia, HNR_WExi, TableTitle)
+    End Sub
+
     'Output Haskind and Newmanm theory result
     Private Sub Output_HaskindNewman(ByVal Bn)
 
@@ -240,28 +251,28 @@ Partial Public Class Main_Form
             Wsh.Cells(RowNum, 2) = Chk_Pres(Bn, i, 1, 1) : Wsh.Cells(RowNum, 3) = Chk_Ener(Bn, i, 1, 1) : Wsh.Cells(RowNum, 4) = Chk_Err(Bn, i, 1, 1)
             ' (1,5)
             Wsh.Cells(RowNum + 1, 1) = "(1,5)"
-            Wsh.Cells(RowNum + 1, 2) = Chk_Pres(Bn, i, 1, 5) : Wsh.Cells(RowNum + 1, 3) = Chk_Ener(Bn, i, 1, 5) : Wsh.Cells(RowNum + 1, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 1, 2) = Chk_Pres(Bn, i, 1, 5) : Wsh.Cells(RowNum + 1, 3) = Chk_Ener(Bn, i, 1, 5) : Wsh.Cells(RowNum + 1, 4) = Chk_Err(Bn, i, 1, 5)
             ' (5,1)
             Wsh.Cells(RowNum + 2, 1) = "(5,1)"
-            Wsh.Cells(RowNum + 2, 2) = Chk_Pres(Bn, i, 5, 1) : Wsh.Cells(RowNum + 2, 3) = Chk_Ener(Bn, i, 5, 1) : Wsh.Cells(RowNum + 2, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 2, 2) = Chk_Pres(Bn, i, 5, 1) : Wsh.Cells(RowNum + 2, 3) = Chk_Ener(Bn, i, 5, 1) : Wsh.Cells(RowNum + 2, 4) = Chk_Err(Bn, i, 5, 1)
             ' (5,5)
             Wsh.Cells(RowNum + 3, 1) = "(5,5)"
-            Wsh.Cells(RowNum + 3, 2) = Chk_Pres(Bn, i, 5, 5) : Wsh.Cells(RowNum + 3, 3) = Chk_Ener(Bn, i, 5, 5) : Wsh.Cells(RowNum + 3, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 3, 2) = Chk_Pres(Bn, i, 5, 5) : Wsh.Cells(RowNum + 3, 3) = Chk_Ener(Bn, i, 5, 5) : Wsh.Cells(RowNum + 3, 4) = Chk_Err(Bn, i, 5, 5)
             ' (2,2)
             Wsh.Cells(RowNum + 5, 1) = "(2,2)"
-            Wsh.Cells(RowNum + 5, 2) = Chk_Pres(Bn, i, 2, 2) : Wsh.Cells(RowNum + 5, 3) = Chk_Ener(Bn, i, 2, 2) : Wsh.Cells(RowNum + 5, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 5, 2) = Chk_Pres(Bn, i, 2, 2) : Wsh.Cells(RowNum + 5, 3) = Chk_Ener(Bn, i, 2, 2) : Wsh.Cells(RowNum + 5, 4) = Chk_Err(Bn, i, 2, 2)
             ' (2,4)
             Wsh.Cells(RowNum + 6, 1) = "(2,4)"
-            Wsh.Cells(RowNum + 6, 2) = Chk_Pres(Bn, i, 2, 4) : Wsh.Cells(RowNum + 6, 3) = Chk_Ener(Bn, i, 2, 4) : Wsh.Cells(RowNum + 6, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 6, 2) = Chk_Pres(Bn, i, 2, 4) : Wsh.Cells(RowNum + 6, 3) = Chk_Ener(Bn, i, 2, 4) : Wsh.Cells(RowNum + 6, 4) = Chk_Err(Bn, i, 2, 4)
             ' (4,2)
             Wsh.Cells(RowNum + 7, 1) = "(4,2)"
-            Wsh.Cells(RowNum + 7, 2) = Chk_Pres(Bn, i, 4, 2) : Wsh.Cells(RowNum + 7, 3) = Chk_Ener(Bn, i, 4, 2) : Wsh.Cells(RowNum + 7, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 7, 2) = Chk_Pres(Bn, i, 4, 2) : Wsh.Cells(RowNum + 7, 3) = Chk_Ener(Bn, i, 4, 2) : Wsh.Cells(RowNum + 7, 4) = Chk_Err(Bn, i, 4, 2)
             ' (4,4)
             Wsh.Cells(RowNum + 8, 1) = "(4,4)"
-            Wsh.Cells(RowNum + 8, 2) = Chk_Pres(Bn, i, 4, 4) : Wsh.Cells(RowNum + 8, 3) = Chk_Ener(Bn, i, 4, 4) : Wsh.Cells(RowNum + 8, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 8, 2) = Chk_Pres(Bn, i, 4, 4) : Wsh.Cells(RowNum + 8, 3) = Chk_Ener(Bn, i, 4, 4) : Wsh.Cells(RowNum + 8, 4) = Chk_Err(Bn, i, 4, 4)
             ' (3,3)
             Wsh.Cells(RowNum + 10, 1) = "(3,3)"
-            Wsh.Cells(RowNum + 10, 2) = Chk_Pres(Bn, i, 3, 3) : Wsh.Cells(RowNum + 10, 3) = Chk_Ener(Bn, i, 3, 3) : Wsh.Cells(RowNum + 10, 4) = Chk_Err(Bn, i, 6, 6)
+            Wsh.Cells(RowNum + 10, 2) = Chk_Pres(Bn, i, 3, 3) : Wsh.Cells(RowNum + 10, 3) = Chk_Ener(Bn, i, 3, 3) : Wsh.Cells(RowNum + 10, 4) = Chk_Err(Bn, i, 3, 3)
             ' (6,6)
             Wsh.Cells(RowNum + 11, 1) = "(6,6)"
             Wsh.Cells(RowNum + 11, 2) = Chk_Pres(Bn, i, 6, 6) : Wsh.Cells(RowNum + 11, 3) = Chk_Ener(Bn, i, 6, 6) : Wsh.Cells(RowNum + 11, 4) = Chk_Err(Bn, i, 6, 6)

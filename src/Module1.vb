@@ -112,6 +112,28 @@ Module Module1
     ''' The text with every line ending made CR LF: the program's readers split lines on CR, while
     ''' AppendLine and WriteLine end lines with LF alone under Mono.
     ''' </summary>
+    ''' <summary>
+    ''' Reads model Bn's HaskindNewman file (FileAdd, as Main_Form.WriteResult writes it) into
+    ''' Radia and WExi(Bn, wave length, heading, mode 1..6), and the six words of its title line
+    ''' into TableTitle(1..6). Blocks of six mode rows run wave length-major, heading-minor.
+    ''' </summary>
+    Public Sub Read_HaskindNewmanFile(ByVal FileAdd As String, ByVal Bn As Integer, ByVal NWL As Integer, ByVal NAng As Integer,
+                                      ByVal Radia(,,,) As Numerics.Complex, ByVal WExi(,,,) As Numerics.Complex, ByVal TableTitle() As String)
+        Dim Line() As String = IO.File.ReadAllText(FileAdd).Split(vbCr)
+        Dim Words As Func(Of Integer, String()) = Function(N) Line(N).Split().Where(Function(W) W <> "").ToArray()
+        Array.Copy(Words(2), 0, TableTitle, 1, 6)
+        For IL As Integer = 1 To NWL
+            For Iwa As Integer = 1 To NAng
+                Dim RowNum As Integer = 3 + (6 + 3) * (NAng * (IL - 1) + Iwa - 1)
+                For M As Integer = 1 To 6
+                    Dim Val() As String = Words(RowNum + M - 1)
+                    Radia(Bn, IL, Iwa, M) = New Numerics.Complex(CDbl(Val(1)), CDbl(Val(2)))
+                    WExi(Bn, IL, Iwa, M) = New Numerics.Complex(CDbl(Val(3)), CDbl(Val(4)))
+                Next
+            Next
+        Next
+    End Sub
+
     Public Function CrLfText(ByVal Text As String) As String
         Return Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
     End Function

@@ -14,32 +14,12 @@ Partial Public Class Main_Form
         Throw New NotImplementedException("ZSWEEP")
     End Sub
 
-    Sub WriteResult()
-        Throw New NotImplementedException("WriteResult")
-    End Sub
-
-    Sub Read_HaskindNewmanResult(ByVal Bn, ByVal Titles)
-        Throw New NotImplementedException("Read_HaskindNewmanResult")
-    End Sub
-
     Sub Interaction_Forc_Cal()
         Throw New NotImplementedException("Interaction_Forc_Cal")
     End Sub
 
     Sub Mori_AbsVel2(ByVal WL, ByVal B33, ByVal A33, ByVal F3, ByVal VO, ByRef Heave)
         Throw New NotImplementedException("Mori_AbsVel2")
-    End Sub
-
-End Class
-
-Partial Public Class Execution_Result
-
-    Sub Read_HaskindNewmanResult(ByVal Bn, ByVal Titles)
-        Throw New NotImplementedException("Read_HaskindNewmanResult")
-    End Sub
-
-    Sub Read_PressureDist(ByVal Bn, ByRef Count)
-        Throw New NotImplementedException("Read_PressureDist")
     End Sub
 
 End Class

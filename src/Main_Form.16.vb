@@ -28,7 +28,7 @@ Partial Public Class Main_Form
         R = -R                                    '初回は正になる
         B = -1.0                                '符号設定パラメータB
 
-        For M = 1 To 2                          '符号反転ループ
+        For M As Integer = 1 To 2               '符号反転ループ
             B = -B
             ' Pass 1 has B = +1 and pass 2 has B = -1; with YP(I)=2 and YP(J)=0.5, DEFY is 1.5 and
             ' then -2.5.
@@ -109,7 +109,7 @@ Partial Public Class Main_Form
         R = -R                                    '初回は正になる
         B = -1.0                                '符号設定パラメータB
 
-        For M = 1 To 2                          '符号反転ループ
+        For M As Integer = 1 To 2               '符号反転ループ
             B = -B
             DEFX = XP(CInt(I)) * R - XP(CInt(J))
             DEFY = YP(CInt(I)) * B - YP(CInt(J))

@@ -66,106 +66,14 @@ Partial Public Class Main_Form
         Static time1, time2 As Date
         time1 = Now
 
-        Parallel.Invoke(
-            Sub()
-                For I = 1 To NER(1)
-                    For J = 1 To I
-                        If J <> I Then
-                            ' Row cell (I,J) takes point J-1 and column cell (J,I) takes point J.
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J - 1), YP(J - 1), ZP(J - 1), SX(I, J), DX(I, J))
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J), YP(J), ZP(J), SX(J, I), DX(J, I))
-                            ' SY negates x. SZ and SN turn the plane by +90 and -90 degrees, (x,y)
-                            ' to (-y,x) and (y,-x). z is kept in all four.
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J - 1), YP(J - 1), ZP(J - 1), SY(I, J), DY(I, J))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J), YP(J), ZP(J), SY(J, I), DY(J, I))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J - 1), XP(J - 1), ZP(J - 1), SZ(I, J), DZ(I, J))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J), XP(J), ZP(J), SZ(J, I), DZ(J, I))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J - 1), -XP(J - 1), ZP(J - 1), SN(I, J), DN(I, J))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J), -XP(J), ZP(J), SN(J, I), DN(J, I))
-                        End If
-                    Next J
-                Next I
-            End Sub,
-            Sub()
-                For I = NER(1) + 1 To NER(2)
-                    For J = 1 To I
-                        If J <> I Then
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J - 1), YP(J - 1), ZP(J - 1), SX(I, J), DX(I, J))
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J), YP(J), ZP(J), SX(J, I), DX(J, I))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J - 1), YP(J - 1), ZP(J - 1), SY(I, J), DY(I, J))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J), YP(J), ZP(J), SY(J, I), DY(J, I))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J - 1), XP(J - 1), ZP(J - 1), SZ(I, J), DZ(I, J))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J), XP(J), ZP(J), SZ(J, I), DZ(J, I))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J - 1), -XP(J - 1), ZP(J - 1), SN(I, J), DN(I, J))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J), -XP(J), ZP(J), SN(J, I), DN(J, I))
-                        End If
-                    Next J
-                Next I
-            End Sub,
-            Sub()
-                For I = NER(2) + 1 To NER(3)
-                    For J = 1 To I
-                        If J <> I Then
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J - 1), YP(J - 1), ZP(J - 1), SX(I, J), DX(I, J))
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J), YP(J), ZP(J), SX(J, I), DX(J, I))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J - 1), YP(J - 1), ZP(J - 1), SY(I, J), DY(I, J))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J), YP(J), ZP(J), SY(J, I), DY(J, I))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J - 1), XP(J - 1), ZP(J - 1), SZ(I, J), DZ(I, J))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J), XP(J), ZP(J), SZ(J, I), DZ(J, I))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J - 1), -XP(J - 1), ZP(J - 1), SN(I, J), DN(I, J))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J), -XP(J), ZP(J), SN(J, I), DN(J, I))
-                        End If
-                    Next J
-                Next I
-            End Sub,
-            Sub()
-                For I = NER(3) + 1 To NER(4)
-                    For J = 1 To I
-                        If J <> I Then
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J - 1), YP(J - 1), ZP(J - 1), SX(I, J), DX(I, J))
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J), YP(J), ZP(J), SX(J, I), DX(J, I))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J - 1), YP(J - 1), ZP(J - 1), SY(I, J), DY(I, J))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J), YP(J), ZP(J), SY(J, I), DY(J, I))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J - 1), XP(J - 1), ZP(J - 1), SZ(I, J), DZ(I, J))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J), XP(J), ZP(J), SZ(J, I), DZ(J, I))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J - 1), -XP(J - 1), ZP(J - 1), SN(I, J), DN(I, J))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J), -XP(J), ZP(J), SN(J, I), DN(J, I))
-                        End If
-                    Next J
-                Next I
-            End Sub,
-            Sub()
-                For I = NER(4) + 1 To NER(5)
-                    For J = 1 To I
-                        If J <> I Then
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J - 1), YP(J - 1), ZP(J - 1), SX(I, J), DX(I, J))
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J), YP(J), ZP(J), SX(J, I), DX(J, I))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J - 1), YP(J - 1), ZP(J - 1), SY(I, J), DY(I, J))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J), YP(J), ZP(J), SY(J, I), DY(J, I))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J - 1), XP(J - 1), ZP(J - 1), SZ(I, J), DZ(I, J))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J), XP(J), ZP(J), SZ(J, I), DZ(J, I))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J - 1), -XP(J - 1), ZP(J - 1), SN(I, J), DN(I, J))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J), -XP(J), ZP(J), SN(J, I), DN(J, I))
-                        End If
-                    Next J
-                Next I
-            End Sub,
-            Sub()
-                For I = NER(5) + 1 To NER(6)
-                    For J = 1 To I
-                        If J <> I Then
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J - 1), YP(J - 1), ZP(J - 1), SX(I, J), DX(I, J))
-                            Call SDNEW(XP(I), YP(I), ZP(I), XP(J), YP(J), ZP(J), SX(J, I), DX(J, I))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J - 1), YP(J - 1), ZP(J - 1), SY(I, J), DY(I, J))
-                            Call SDNEW(-XP(I), YP(I), ZP(I), -XP(J), YP(J), ZP(J), SY(J, I), DY(J, I))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J - 1), XP(J - 1), ZP(J - 1), SZ(I, J), DZ(I, J))
-                            Call SDNEW(-YP(I), XP(I), ZP(I), -YP(J), XP(J), ZP(J), SZ(J, I), DZ(J, I))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J - 1), -XP(J - 1), ZP(J - 1), SN(I, J), DN(I, J))
-                            Call SDNEW(YP(I), -XP(I), ZP(I), YP(J), -XP(J), ZP(J), SN(J, I), DN(J, I))
-                        End If
-                    Next J
-                Next I
-            End Sub)
+        ' Friend Class d fills the rows of SX..DN band by band: at, au, av, aw and ax take the
+        ' first five bands with SDNEW to SDNEW_R5, FillInfluence the last with SDNEW_R6. Each part
+        ' writes only its own rows, so the six run side by side and all are done on return.
+        Dim Fill As New d
+        Fill.ap = NER
+        Fill.aq = NE
+        Fill.ar = Me
+        Parallel.Invoke(AddressOf Fill.at, AddressOf Fill.au, AddressOf Fill.av, AddressOf Fill.aw, AddressOf Fill.ax, AddressOf Fill.FillInfluence)
 
         time2 = Now
         Dim diff As TimeSpan = time2.Subtract(time1)
@@ -177,7 +85,7 @@ Partial Public Class Main_Form
         'DIJ is segment potential considering triangle elements
         Dim RXMJ, RYMJ, RZMJ, RXMI, RYMI, RZMI, AX, AY, AZ, AMO, ALE, DSIG, DDUB As Double
         Dim XM(4) As Double, YM(4) As Double, ZM(4) As Double
-        Dim K As Integer
+        Dim K, I As Integer
 
         For I = 1 To 4
             XM(I) = X1(I)

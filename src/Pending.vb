@@ -2,18 +2,6 @@
 ' program builds. This file goes when those issues are done.
 Partial Public Class Main_Form
 
-    Sub WSOLVE(ByVal WL, ByVal M0)
-        Throw New NotImplementedException("WSOLVE")
-    End Sub
-
-    Sub WFORCE(ByVal WL, ByVal M0, ByVal M00)
-        Throw New NotImplementedException("WFORCE")
-    End Sub
-
-    Sub ZSWEEP(ByVal MXP, ByVal N, ByRef A, ByRef B, ByVal NRHS, ByVal EPS)
-        Throw New NotImplementedException("ZSWEEP")
-    End Sub
-
     Sub WriteResult()
         Throw New NotImplementedException("WriteResult")
     End Sub

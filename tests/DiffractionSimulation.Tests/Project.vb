@@ -110,6 +110,24 @@ Friend Module Project
         theory.ConfirmMath.PerformClick()
     End Sub
 
+    ''' <summary>Pre-Execute Check List, answered Yes: Run becomes enabled when the input is complete.</summary>
+    Sub CheckList()
+        Answer("Yes", Sub() Insert("Pre-Execute Check List"))
+    End Sub
+
+    ''' <summary>Starts the run and pumps messages until the worker is done; the closing message is answered.</summary>
+    Sub RunAndWait(main As Main_Form, start As Action)
+        Project.Answer("OK", Sub()
+                                 start()
+                                 Dim limit = Now.AddMinutes(2)
+                                 While main.BackgroundWorker1.IsBusy AndAlso Now < limit
+                                     Application.DoEvents()
+                                     Threading.Thread.Sleep(20)
+                                 End While
+                             End Sub)
+        Assert.False(main.BackgroundWorker1.IsBusy)
+    End Sub
+
     ''' <summary>
     ''' Does the action; a dialog it opens (a MsgBox, the folder browser) is answered with the button
     ''' named. Returns the dialog's text, or Nothing when no dialog opened.

@@ -63,7 +63,7 @@ Namespace Microsoft.Office.Interop.Excel
         Inherits List(Of Worksheet)
 
         ''' <summary>A sheet by its number, from 1, or by its name.</summary>
-        Default Public Overloads ReadOnly Property Item(index As Object) As Worksheet
+        Default Public Shadows ReadOnly Property Item(index As Object) As Worksheet
             Get
                 If TypeOf index Is String Then Return Find(Function(s) s.Name = CStr(index))
                 Return MyBase.Item(CInt(index) - 1)

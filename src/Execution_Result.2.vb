@@ -238,12 +238,12 @@ Partial Public Class Execution_Result
                     Exit For
                 End If
             Next
-            ' Sel_Inter picks the plain or the interaction result. A value other than 0 or 1 shows
-            ' neither.
-            If SetChk.Sel_Inter = 0 Then
+            ' Sel_Inter picks the plain or the interaction result; one model has no interaction
+            ' result, as Read_Executed_Result reads it only for more than one.
+            If SetChk.Sel_Inter = 0 Or SetChk.Status(1) = 1 Then
                 Call Result_RAO(Show_Dir)
             End If
-            If SetChk.Sel_Inter = 1 Then
+            If SetChk.Sel_Inter = 1 And SetChk.Status(1) > 1 Then
                 Call Result_Inter_RAO(Show_Dir)
             End If
 
@@ -256,10 +256,10 @@ Partial Public Class Execution_Result
                     Exit For
                 End If
             Next
-            If SetChk.Sel_Inter = 0 Then
+            If SetChk.Sel_Inter = 0 Or SetChk.Status(1) = 1 Then
                 Call Result_Excit_Force(Show_Dir)
             End If
-            If SetChk.Sel_Inter = 1 Then
+            If SetChk.Sel_Inter = 1 And SetChk.Status(1) > 1 Then
                 Call Result_InterExcit_Force(Show_Dir)
             End If
 

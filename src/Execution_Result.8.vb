@@ -17,9 +17,9 @@ Partial Public Class Execution_Result
         ' ====== First calculate the motion energy of Heaving, Surge and Pitching =======
 
         For ii = 1 To 6
-            ' Sel_Inter picks which set of four arrays is read. Both sets share the (body,
-            ' wavelength, angle, mode) index order.
-            If SetChk.Sel_Inter = 0 Then
+            ' Sel_Inter picks which set of four arrays is read; the interaction set exists only
+            ' for more than one model. Both share the (body, wavelength, angle, mode) order.
+            If SetChk.Sel_Inter = 0 Or SetChk.Status(1) = 1 Then
                 ForA = FORAMP(ImCtr.Bnum, ImCtr.WLgt, ImCtr.WAng, ii)
                 ForP = FORPHA(ImCtr.Bnum, ImCtr.WLgt, ImCtr.WAng, ii)
                 MoA = MOTAMP(ImCtr.Bnum, ImCtr.WLgt, ImCtr.WAng, ii)

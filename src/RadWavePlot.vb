@@ -175,8 +175,11 @@ Public Class RadWavePlot
 
         g.Dispose()
         Me.Picture.Image = Back
-        ' The same bitmap that is on screen is written to ImCtr.FileName on every call.
-        Back.Save(ImCtr.FileName)
+        ' The same bitmap that is on screen is written to ImCtr.FileName on every call, through a
+        ' file stream so that the path is taken as the program's other files are.
+        Using Frame As New IO.FileStream(ImCtr.FileName, IO.FileMode.Create)
+            Back.Save(Frame, Back.RawFormat)
+        End Using
 
     End Sub
     ' *************************************************************************************************************

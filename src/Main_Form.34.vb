@@ -94,9 +94,10 @@ Partial Public Class Main_Form
 
 				' Each next point is where a line through the previous point, perpendicular to the
 				' slot's summed direction, meets the ray from the origin through the segment
-				' point. Zero vectors fall back to slopes of -1 and 1.
+				' point. Zero vectors fall back to slopes of -1 and 1; the slope across the slot
+				' is mirrored for the second half, which lies on the negative x side.
 				If (RadPot.PlaneSegForX(MNum, I23, I24 - 1) = 0.0# And RadPot.PlaneSegForY(MNum, I23, I24 - 1) = 0.0#) Then
-					MTMP1 = -1.0#
+					MTMP1 = If(I23 = 1, -1.0#, 1.0#)
 				Else
 					MTMP1 = -1.0# * RadPot.PlaneSegForX(MNum, I23, I24 - 1) / RadPot.PlaneSegForY(MNum, I23, I24 - 1)
 				End If
@@ -113,7 +114,7 @@ Partial Public Class Main_Form
 			Next
 
 			If (RadPot.PlaneSegForX(MNum, I23, 9) = 0.0# And RadPot.PlaneSegForY(MNum, I23, 9) = 0.0#) Then
-				MTMP1 = 1.0#
+				MTMP1 = If(I23 = 1, 1.0#, -1.0#)
 			Else
 				MTMP1 = -1.0# * RadPot.PlaneSegForX(MNum, I23, 9) / (-1.0# * RadPot.PlaneSegForY(MNum, I23, 9))
 			End If

@@ -109,10 +109,6 @@ Module Module1
     Public RadWav As RadWPlot
     Public ImCtr As ImageCtr
     ''' <summary>
-    ''' The text with every line ending made CR LF: the program's readers split lines on CR, while
-    ''' AppendLine and WriteLine end lines with LF alone under Mono.
-    ''' </summary>
-    ''' <summary>
     ''' Reads model Bn's HaskindNewman file (FileAdd, as Main_Form.WriteResult writes it) into
     ''' Radia and WExi(Bn, wave length, heading, mode 1..6), and the six words of its title line
     ''' into TableTitle(1..6). Blocks of six mode rows run wave length-major, heading-minor.
@@ -134,6 +130,10 @@ Module Module1
         Next
     End Sub
 
+    ''' <summary>
+    ''' The text with every line ending made CR LF: the program's readers split lines on CR, while
+    ''' AppendLine and WriteLine end lines with LF alone under Mono.
+    ''' </summary>
     Public Function CrLfText(ByVal Text As String) As String
         Return Text.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
     End Function

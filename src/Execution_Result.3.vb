@@ -200,9 +200,9 @@ Partial Public Class Execution_Result
         ReDim X_Axis(Wlength(0)), Y_Axis(Wlength(0)), ListName(2)
         Y_Max = 0
         Y_Min = 0
-        ' Directions 4 to 6 read the same Drift_Fix component as Dir - 3 and differ only in the
-        ' Sel_Direct(3, Dir) label. A direction above 6 fills nothing, so every Y value and both
-        ' limits stay zero.
+        ' Directions 1 to 3 are the fixed body's components and 4 to 6 the free body's, as the
+        ' Sel_Direct(3, Dir) labels say. A direction above 6 fills nothing, so every Y value and
+        ' both limits stay zero.
         If Dir <= 3 Then
             For i = 1 To Wlength(0)
                 X_Axis(i) = Wlength(i)
@@ -213,8 +213,8 @@ Partial Public Class Execution_Result
         ElseIf Dir <= 6 Then            'For Pitch around COG Position
             For i = 1 To Wlength(0)
                 X_Axis(i) = Wlength(i)
-                ' Dir - 3 maps 4, 5 and 6 back to components 1, 2 and 3 of Drift_Fix.
-                Y_Axis(i) = Drift_Fix(Show_Body, i, Show_Angle, Dir - 3)        'wlength, body, degree, for Surge
+                ' Dir - 3 maps 4, 5 and 6 back to components 1, 2 and 3 of Drift_Free.
+                Y_Axis(i) = Drift_Free(Show_Body, i, Show_Angle, Dir - 3)        'wlength, body, degree, for Surge
                 If Y_Max < Y_Axis(i) Then Y_Max = Y_Axis(i)
                 If Y_Min > Y_Axis(i) Then Y_Min = Y_Axis(i)
             Next

@@ -111,7 +111,7 @@ Public Class ResultsTests
     ''' <summary>
     ''' View Executed Results opens the viewer on the run (one body, interaction ticked); Show
     ''' Result for heave motion at heading 90 lists the run's amplitudes and phases and draws the
-    ''' graph.
+    ''' graph, and for the free body's sway drift force lists that force.
     ''' </summary>
     <Fact>
     Sub ShowResultListsAndDrawsTheChosenDirection()
@@ -131,6 +131,15 @@ Public Class ResultsTests
                    For wave = 1 To 3
                        Near(P.Value("MOTAMP", 1, wave, 2, 3), rows(wave - 1).SubItems(2).Text)
                        Near(P.Value("MOTPHA", 1, wave, 2, 3), rows(wave - 1).SubItems(3).Text)
+                   Next
+
+                   ' The free body's drift force, not the fixed body's.
+                   view.Combo_GraphType.SelectedItem = "Drift_Force"
+                   view.Combo_Direction.SelectedItem = "Free_Y"
+                   view.Btn_Show.PerformClick()
+                   rows = view.ListView1.Items.Cast(Of ListViewItem)().ToArray()
+                   For wave = 1 To 3
+                       Near(P.Value("Drift_Free", 1, wave, 2, 2), rows(wave - 1).SubItems(2).Text)
                    Next
                    Project.CloseAll()
                End Sub)

@@ -338,6 +338,48 @@ Partial Public Class Main_Form
 		Next N2
 	End Sub
 
+	Sub Mori_AbsVel2(ByVal WL As Double, ByVal B33 As Double, ByVal A33 As Double, ByVal F3 As Complex, ByVal VO As Double, ByRef Heave As Object)
+		'-------------------------------------------------------------------------
+		' Mori Absolute Velocity of the body in its own incident wave
+		'-------------------------------------------------------------------------
+		' The single-body form of Mori_AbsVel_Interaction: the wave of unit amplitude gives each
+		' panel facing down the velocity -SECWK*EXP(-K*ZZ) in the phase of its X, and the
+		' linearised drag of these panels adds Mor_D to the heave damping and takes Mor_For off
+		' the exciting force, both in the normalisation of B33 and F3.
+		Dim CD As Double = 0
+		Dim ZZ As Double
+		Dim XL2, SDLESS As Double
+		Dim SECWK As Double
+		Dim ZVAL As Complex
+		Dim LX As Integer
+
+		XL2 = 2 * Math.PI / (WL / MLength)
+		SECWK = (2 * PI * WL / 9.81) ^ 0.5  ' Wave Period
+		SECWK = 2 * PI / SECWK  ' Wave Frequency
+		Call Drag_Coff(CD, ZZ)
+
+		Mor_D = 0
+		Mor_For = New Complex(0, 0)
+		For LX = 1 To XP(0)
+			If VNDS(3, LX) > 0 Then
+				ZVAL = New Complex(-SECWK * Math.Exp(-XL2 * ZZ) * Math.Cos(XL2 * XP(LX)), -SECWK * Math.Exp(-XL2 * ZZ) * -Math.Sin(XL2 * XP(LX)))
+				SDLESS = 1 / 2 * CD * (DS(LX) * MLength ^ 2) * 8 / 3 / PI * Math.Abs(ZVAL.Real)
+				Mor_D = Mor_D + SDLESS
+				Mor_For = Mor_For + SDLESS * ZVAL
+			End If
+		Next LX
+		Mor_D = Mor_D / SECWK / VOL
+		Mor_For = Mor_For / 9.81 / WAREA
+
+		Heave = VO * (F3 - Mor_For) / New Complex(VO - 1 - A33, B33 + Mor_D)
+		' Columns: 1 diffraction (MOTION), 2 Morison, 3 total.
+		H_RAO(RunCal, 2) = Heave
+		H_Damp(RunCal, 2) = Mor_D
+		H_Damp(RunCal, 3) = B33 + Mor_D
+		H_Force(RunCal, 2) = Mor_For
+		H_Force(RunCal, 3) = F3 - Mor_For
+	End Sub
+
 	Sub Drag_Coff(ByRef CD, ByRef ZZ)
 		'PIR Paper
 		Const IQ As Integer = 6

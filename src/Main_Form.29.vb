@@ -66,6 +66,114 @@ Partial Public Class Main_Form
     Private Sub Cal_SurgePitch_Click(sender As Object, e As EventArgs) Handles Cal_SurgePitch.Click
         Interaction_Forc_Cal()
     End Sub
+    ''' <summary>
+    ''' Motions of the bodies in each other's waves. ArrUnitEner(I, K, panel, mode)/WL^0.5 is the
+    ''' amplitude, at a panel of body I, of the wave that body K radiates in unit motion of that
+    ''' mode; InterDir is its direction there in body I's axes, and InterCtLgt the length over which
+    ''' Mori_AbsVel_Interaction takes its phase. Its pressure over body I (the mirrored panel at -Y
+    ''' reached 2Y*SIN(InterDir) later) gives ZExForItr(I, K, wave length, mode of I, mode of K) in
+    ''' the normalisation of ZEXF. For each wave length and heading, each body's own added mass,
+    ''' damping and exciting force go to MOTION_INT: first alone, then with the forces of the waves
+    ''' the other bodies radiate in those motions (in the phase of the incident wave at body I)
+    ''' added. For cylinders under Morison drag, Mor_Damp and Mor_Force (per unit motion of body K)
+    ''' add the drag in body K's waves to the heave, scaled by the motion amplitude as the drag is
+    ''' linearised.
+    ''' </summary>
+    Sub Interaction_Forc_Cal()
+        Dim NB As Integer = SetChk.Status(1)
+        Dim TableTitle(13) As String
+        Dim ZTRSG(6, 1) As Complex
+        Dim ZMOT(NB, 6), ZNEW(NB, 6), ZFOR(NB, 6) As Complex
+        Dim WAVK(NB) As Double
+        Dim AK, PHS As Double
+        Dim ZSUM, ZWAV As Complex
+
+        ReDim IntMotAmp(NB, Wlength(0), WAng(0), 6), IntMotPhs(NB, Wlength(0), WAng(0), 6), IntForAmp(NB, Wlength(0), WAng(0), 6)
+        For I As Integer = 1 To NB
+            Call Read_AddMDampResult(I, TableTitle)
+            Call Read_ForceResult(I, TableTitle)
+        Next
+
+        For I As Integer = 1 To NB
+            Call ReadHydroStatic(I)
+            Call ReadOffset(I)
+            For IL As Integer = 1 To Wlength(0)
+                AK = PI2 / (Wlength(IL) / MLength)
+                For K As Integer = 1 To NB
+                    If K <> I Then
+                        For N As Integer = 1 To 6
+                            For M As Integer = 1 To 6
+                                ZSUM = New Complex(0, 0)
+                                For Np As Integer = 1 To XP(0)
+                                    ZWAV = ArrUnitEner(I, K, Np, N) / Wlength(IL) ^ 0.5 * Math.Exp(-AK * ZP(Np)) * Complex.FromPolarCoordinates(1, -AK * InterCtLgt(I, K, Np) / MLength)
+                                    ' Modes 1, 3 and 5 are even in Y, 2, 4 and 6 odd.
+                                    ZSUM = ZSUM + ZWAV * VNDS(M, Np) * (1 + (-1) ^ (M + 1) * Complex.FromPolarCoordinates(1, 2 * AK * YP(Np) * Math.Sin(InterDir(I, K, Np))))
+                                Next
+                                ZExForItr(I, K, IL, M, N) = DNON * ZSUM
+                            Next
+                        Next
+                    End If
+                Next
+            Next
+        Next
+
+        For IL As Integer = 1 To Wlength(0)
+            RunCal = IL
+            For Iwa As Integer = 1 To WAng(0)
+                ' Pass 0 is each body alone; MOTION_INT fills column 1 only.
+                For Pass As Integer = 0 To 1
+                    For I As Integer = 1 To NB
+                        ModelCal = I
+                        Call ReadHydroStatic(I)
+                        If SetChk.Status(3) = 2 Then Read_ViscData(I)
+                        WAVK(I) = PI2 / (Wlength(IL) / MLength)
+                        ReDim AA(6, 6), BB(6, 6), ZEXF(6, 1)
+                        For M As Integer = 1 To 6
+                            For N As Integer = 1 To 6
+                                AA(M, N) = AddMass(I, IL, M, N)
+                                BB(M, N) = Damping(I, IL, M, N)
+                            Next
+                            ZEXF(M, 1) = Complex.FromPolarCoordinates(FORAMP(I, IL, Iwa, M), FORPHA(I, IL, Iwa, M) * PI / 180)
+                        Next
+                        For K As Integer = 1 To NB
+                            If Pass > 0 And K <> I Then
+                                PHS = PI2 / Wlength(IL) * ((PSurge(K) - PSurge(I)) * Math.Cos(WAng(Iwa) * PI / 180) + (PSway(K) - PSway(I)) * Math.Sin(WAng(Iwa) * PI / 180))
+                                For N As Integer = 1 To 6
+                                    ZWAV = ZMOT(K, N) * Complex.FromPolarCoordinates(1, PHS)
+                                    For M As Integer = 1 To 6
+                                        ZEXF(M, 1) = ZEXF(M, 1) + ZExForItr(I, K, IL, M, N) * ZWAV
+                                    Next
+                                    If SetChk.Status(3) = 3 Then
+                                        BB(3, 3) = BB(3, 3) + Mor_Damp(IL, I, K, N) * Complex.Abs(ZWAV)
+                                        ZEXF(3, 1) = ZEXF(3, 1) - Mor_Force(IL, I, K, N) * Complex.Abs(ZWAV) * ZWAV
+                                    End If
+                                Next
+                            End If
+                        Next
+                        Call MOTION_INT(Wlength(IL), ZTRSG)
+                        For M As Integer = 1 To 6
+                            ZFOR(I, M) = ZEXF(M, 1)
+                            ZNEW(I, M) = ZTRSG(M, 1)
+                        Next
+                    Next
+                    ZMOT = ZNEW.Clone()
+                Next
+
+                ' As MOTION gives them: rotations over K*L, phases in degrees.
+                For I As Integer = 1 To NB
+                    For M As Integer = 1 To 6
+                        IntMotAmp(I, IL, Iwa, M) = Complex.Abs(ZMOT(I, M)) / If(M > 3, WAVK(I), 1)
+                        IntMotPhs(I, IL, Iwa, M) = Math.Atan2(ZMOT(I, M).Imaginary, ZMOT(I, M).Real) * 180 / PI
+                        IntForAmp(I, IL, Iwa, M) = Complex.Abs(ZFOR(I, M))
+                    Next
+                Next
+            Next
+        Next
+
+        For I As Integer = 1 To NB
+            Call Write_IntResult(I)
+        Next
+    End Sub
     'Hydrodynamic interaction
     Public Sub Inter_Spreading()
         'Interaction of more than one 2D body

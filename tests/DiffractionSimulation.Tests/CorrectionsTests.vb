@@ -1,5 +1,4 @@
 Imports System.Numerics
-Imports System.Reflection
 Imports Diffraction_Simulation.My
 
 ''' <summary>
@@ -41,7 +40,7 @@ Public Class CorrectionsTests
                                                     theory.ConfirmMath.PerformClick()
                                                 End Sub)
                       Dim a33 = CDbl(Field(main, "AddMass").GetValue(1, 1, 3, 3)), b33 = CDbl(Field(main, "Damping").GetValue(1, 1, 3, 3))
-                      Dim vo = CDbl(GetType(Main_Form).GetField("AWLVOL", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main)) / (2 * Math.PI / 4)
+                      Dim vo = CDbl(Project.Field(main, "AWLVOL")) / (2 * Math.PI / 4)
                       Dim w = 2 * Math.PI / Math.Sqrt(4 * 2 * Math.PI / 9.81)
                       Dim expected = vo * CDbl(Field(main, "FORAMP").GetValue(1, 1, 1, 3)) /
                                      Complex.Abs(New Complex(vo - 1 - a33, b33 + 0.05 * (1 + a33) * (2 * Math.PI / 1.5) / w))
@@ -112,20 +111,12 @@ Public Class CorrectionsTests
     End Function
 
     Private Function Field(main As Main_Form, name As String) As Array
-        Return DirectCast(GetType(Main_Form).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), Array)
+        Return DirectCast(Project.Field(main, name), Array)
     End Function
 
-    ''' <summary>Runs the test body on the UI thread on a new project folder, closing every window and removing the folder after.</summary>
+    ''' <summary>Runs the test body on the UI thread on a new project folder with the main window on it.</summary>
     Private Sub InProject(body As Action(Of String, Main_Form))
-        UI.Run(Sub()
-                   Dim folder = Project.NewFolder()
-                   Try
-                       body(folder, Project.Start(folder))
-                   Finally
-                       Project.CloseAll()
-                       Directory.Delete(folder, True)
-                   End Try
-               End Sub)
+        Project.InFolder(Sub(folder) body(folder, Project.Start(folder)))
     End Sub
 
 End Class

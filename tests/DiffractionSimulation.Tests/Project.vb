@@ -29,6 +29,24 @@ Friend Module Project
         Return main
     End Function
 
+    ''' <summary>Runs the test body on the UI thread in a new folder, closing every window and removing the folder after.</summary>
+    Sub InFolder(body As Action(Of String))
+        UI.Run(Sub()
+                   Dim folder = NewFolder()
+                   Try
+                       body(folder)
+                   Finally
+                       CloseAll()
+                       Directory.Delete(folder, True)
+                   End Try
+               End Sub)
+    End Sub
+
+    ''' <summary>A field of the main window that the program keeps to itself (its result arrays, its hydrostatics).</summary>
+    Function Field(main As Main_Form, name As String) As Object
+        Return GetType(Main_Form).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main)
+    End Function
+
     ''' <summary>Closes every open window, the main window too, as at the program's end.</summary>
     Sub CloseAll()
         For Each open In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()

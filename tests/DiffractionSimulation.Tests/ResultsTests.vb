@@ -1,5 +1,4 @@
 Imports System.Numerics
-Imports System.Reflection
 Imports Diffraction_Simulation.My
 
 ''' <summary>
@@ -25,7 +24,7 @@ Public Class RunProject
                            If e.ProgressPercentage < 100 Then Return
                            For Each name In {"MOTAMP", "MOTPHA", "FORAMP", "Drift_Free", "AddMass", "Chk_Err", "HNR_Radia",
                                              "PresDistX", "PresDistY", "PresDistZ", "PresDistN"}
-                               Run(name) = DirectCast(GetType(Main_Form).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), Array)
+                               Run(name) = DirectCast(Project.Field(main, name), Array)
                            Next
                        End Sub
                    Project.RunAndWait(main, Sub() main.Btn_RunExe.PerformClick())

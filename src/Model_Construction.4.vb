@@ -176,8 +176,9 @@ Partial Public Class Model_Construction
             LN = Sqrt(DETA ^ 2 + DETB ^ 2 + DETC ^ 2)
             ' Where sin(LN) is zero, all rows meet in one node, so in the last panel of a row
             ' corners 2 and 4 coincide and the first cross product is zero; corner 3 then supplies
-            ' the normal.
-            If LN = 0 Then
+            ' the normal. Sin(PI) is about 1.2E-16, not 0, so that product is rounding noise (about
+            ' 1E-18 against 3E-3 for a whole triangle) and is taken as zero below 1E-9 of the area.
+            If LN < 0.000000001 * DS(INDEX) Then
                 P2X = XQ(PR21) - XQ(KSUP)
                 P2Y = YQ(PR21) - YQ(KSUP)
                 P2Z = ZQ(PR21) - ZQ(KSUP)

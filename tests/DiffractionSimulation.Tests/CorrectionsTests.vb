@@ -3,7 +3,8 @@ Imports Diffraction_Simulation.My
 
 ''' <summary>
 ''' The corrections and the multi-body interaction (JOBS.md 10 and 11), run from the main window on
-''' coarse cylinders (diameter 1, draught 0.3) whose heave resonance lies near the wave length 4.
+''' coarse cylinders (diameter 1, draught 0.3) whose heave resonance lies near the wave length 4,
+''' the interaction one beside an ellipsoid.
 ''' </summary>
 Public Class CorrectionsTests
 
@@ -50,15 +51,15 @@ Public Class CorrectionsTests
     End Sub
 
     ''' <summary>
-    ''' Two cylinders side by side with interaction: each model's interaction files hold finite
-    ''' motions and forces that differ from the body alone (its neighbour's waves sway it in head
-    ''' seas), the export adds the InteractionMotionRAO sheet, and the viewer shows the interaction
-    ''' motion.
+    ''' A cylinder and an ellipsoid side by side with interaction: each model's interaction files
+    ''' hold finite motions and forces that differ from the body alone (its neighbour's waves sway
+    ''' it in head seas), the export adds the InteractionMotionRAO sheet, and the viewer shows the
+    ''' interaction motion.
     ''' </summary>
     <Fact>
     Sub InteractionGivesEachBodyItsMotionInTheOthersWaves()
         InProject(Sub(folder, main)
-                      Project.AddModels(Sub(m) Project.SaveCylinder(m), Sub(m) Project.SaveCylinder(m, sway:="2"))
+                      Project.AddModels(Sub(m) Project.SaveCylinder(m), Sub(m) Project.SaveEllipsoid(m, sway:="2"))
                       Project.AddWaves({"4", "8"}, {"0", "90"})
                       Project.ChooseTheory(interaction:=True)
                       Project.CheckList()

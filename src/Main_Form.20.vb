@@ -59,7 +59,7 @@ Partial Public Class Main_Form
 			' Stops at MX − 1 because each step also reads harmonic J + 1, so F1 and F2 need MX +
 			' 1 entries.
 			For J = 1 To MX - 1
-				L = J
+				L = J + 1
 				P11 = P11 + Complex.Abs(F1(J, I)) ^ 2 + Complex.Abs(F2(J, I)) ^ 2
 				T11 = T11 + (F1(J, I) * Complex.Conjugate(F1(J + 1, I))).Real
 				T11 = T11 + (F2(J, I) * Complex.Conjugate(F2(J + 1, I))).Real
@@ -97,7 +97,7 @@ Partial Public Class Main_Form
 			T31 = (F2(1, I) * Math.Cos(B) - F1(1, I) * Math.Sin(B)).Real
 
 			For J = 1 To MX - 1
-				L = J
+				L = J + 1
 				P12 = P12 + Complex.Abs(F1(J, I)) ^ 2 + Complex.Abs(F2(J, I)) ^ 2
 				T11 = T11 + (F1(J, I) * Complex.Conjugate(F1(J + 1, I))).Real
 				T11 = T11 + (F2(J, I) * Complex.Conjugate(F2(J + 1, I))).Real

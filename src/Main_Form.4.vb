@@ -386,8 +386,14 @@ Partial Public Class Main_Form
     End Sub
     Private Sub FolderControl()
 
-        ' An empty path creates nothing. A folder without General gets one created but no status
-        ' is read, so SetChk keeps the values it already holds.
+        ' An empty path creates nothing. A folder without General gets one created. A folder
+        ' without ProjStat begins as the program's start leaves it: every status zero, the lists
+        ' empty and Run disabled.
+        If Not My.Computer.FileSystem.FileExists(FolderAdd + "\General\ProjStat") Then
+            ReDim SetChk.Status(4) : SetChk.Sel_Inter = 0 : Arrangement_List()
+            List_ModelInfor.Items.Clear() : List_WaveLgt.Items.Clear() : List_WaveDirect.Items.Clear()
+            Btn_RunExe.Enabled = False : Btn_StopExe.Enabled = False
+        End If
         If My.Computer.FileSystem.DirectoryExists(FolderAdd) Then
             If My.Computer.FileSystem.DirectoryExists(FolderAdd + "\General") Then
                 If My.Computer.FileSystem.FileExists(FolderAdd + "\General\ProjStat") Then

@@ -84,6 +84,7 @@ Partial Public Class Model_Construction
         ElseIf SEMI_SUB.Checked Then
             SEMI_SUB_MESH()
         ElseIf Shiphull.Checked Then
+            If Ship_OffSFile.Text = Nothing Or Ship_PanelFile.Text = Nothing Then MsgBox("No Attached File") : Exit Sub
             Ship_MESH()
         Else
             'do nothing.

@@ -161,7 +161,6 @@ Partial Public Class Model_Construction
         Next itmp
     End Sub
     Private Sub Ship_MESH()
-        If Ship_OffSFile.Text = Nothing Or Ship_PanelFile.Text = Nothing Then MsgBox("No Attached File") : Exit Sub
         ' The offset reader must run first because it sizes XP and the other panel arrays. The
         ' panel reader then leaves the highest panel number in XP(0), which is passed on as the
         ' panel count.

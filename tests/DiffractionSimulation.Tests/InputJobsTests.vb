@@ -13,7 +13,7 @@ Public Class InputJobsTests
     End Function
 
     <Fact>
-    Sub SelectFolderOpensAnEmptyFolderAndBringsBackAFilledOne()
+    Sub SelectFolderOpensAnEmptyFolderBringsBackAFilledOneAndStartsANewOneEmpty()
         UI.Run(Sub()
                    Dim folder = Project.NewFolder()
                    Dim main = Project.Start(folder)
@@ -23,13 +23,28 @@ Public Class InputJobsTests
 
                    Project.AddModels(Sub(m) Project.SaveEllipsoid(m))
                    Project.AddWaves({"2", "1"}, {"0", "90", "180"})
-                   Project.ChooseTheory(morison:=True)
+                   Project.ChooseTheory(morison:=True, interaction:=True)
 
                    main = Project.Start(folder)
                    Assert.Equal({"Model 1"}, main.ComboB_Model_Sel.Items.Cast(Of String)())
                    Assert.Equal({"1", "2"}, Column(main.List_WaveLgt))
                    Assert.Equal({"0", "90", "180"}, Column(main.List_WaveDirect))
-                   Assert.Equal("Diffraction Potential Theory With Morison Drag Correction", main.MathModelInfor.Text)
+                   Assert.Equal("Diffraction Potential Theory With Morison Drag Correction" & vbNewLine &
+                                "With Hydrodynamic Interaction Calculation", main.MathModelInfor.Text)
+                   Assert.True(main.Btn_RunExe.Enabled)
+
+                   ' A new empty folder after it begins as the program's start: nothing of the old project.
+                   main.ComboB_Model_Sel.SelectedItem = "Model 1"
+                   main.ProjectFolder.Text = Project.NewFolder()
+                   Project.Answer("Cancel", AddressOf main.Btn_SelProjFolder.PerformClick)
+                   Assert.Equal({0, 0, 0, 0, 0}, SetChk.Status)
+                   Assert.Equal(0, SetChk.Sel_Inter)
+                   For Each list In {main.List_ModelInfor, main.List_ArranInfor, main.List_WaveLgt, main.List_WaveDirect}
+                       Assert.Empty(list.Items)
+                   Next
+                   Assert.Empty(main.ComboB_Model_Sel.Items)
+                   Assert.Equal("No Mathematical Model Selected", main.MathModelInfor.Text)
+                   Assert.False(main.Btn_RunExe.Enabled)
                    Project.CloseAll()
                End Sub)
     End Sub
@@ -49,6 +64,8 @@ Public Class InputJobsTests
                        "4 QPPL 5 8 9 6" & vbCrLf & "5 QPPL 1 10 7 4" & vbCrLf & "6 TPPL 3 6 9" & vbCrLf)
                    Dim main = Project.Start(folder)
                    Dim m = Project.OpenModels()
+                   m.Shiphull.Checked = True : m.Ship_OffSFile.Text = "" : m.Ship_PanelFile.Text = ""
+                   Assert.Contains("No Attached File", Project.Answer("OK", AddressOf m.Btn_Generate_Off.PerformClick))
                    Project.SaveEllipsoid(m)
                    Assert.NotNull(m.MainFormDraw.Image)
                    Project.SaveCylinder(m)

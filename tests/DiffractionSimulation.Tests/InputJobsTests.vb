@@ -243,7 +243,23 @@ Public Class InputJobsTests
                    main.Btn_SystemChk.PerformClick()
                    Assert.Equal(2 * (32 + 40), MeshChk.Panel(1, 0, 0))
                    Assert.InRange(Drawn(), 1000, 20000)
-                   MyProject.Forms.Rotation_Image.exit_Anima.PerformClick()
+                   ' Surface, then Surface with Full Mesh, shade the bodies without an exception,
+                   ' which the drawing's Catch would answer by turning a rotation bar.
+                   view = MyProject.Forms.Rotation_Image
+                   Dim bars = {view.HScrollBarXRotation, view.HScrollBarYRotation, view.HScrollBarZRotation}
+                   Dim angles = bars.Select(Function(b) b.Value).ToArray()
+                   Dim thrown As New List(Of Exception)
+                   Dim record As EventHandler(Of Runtime.ExceptionServices.FirstChanceExceptionEventArgs) = Sub(s, e) thrown.Add(e.Exception)
+                   AddHandler AppDomain.CurrentDomain.FirstChanceException, record
+                   view.CheckShip_Surface.Checked = True
+                   For Each mesh In {view.half, view.full}
+                       mesh.Checked = True
+                       Drawn()
+                   Next
+                   RemoveHandler AppDomain.CurrentDomain.FirstChanceException, record
+                   Assert.Empty(thrown)
+                   Assert.Equal(angles, bars.Select(Function(b) b.Value))
+                   view.exit_Anima.PerformClick()
                    Assert.Empty(Application.OpenForms.OfType(Of Side_Random)())
                    Project.CloseAll()
                End Sub)

@@ -540,19 +540,10 @@ Partial Public Class Main_Form
             ' panel numbers shifted as its panels were, and the mirror's have y negated.
             For p = MINo + 2 To MINo + 1 + LoNo
                 TempBit = YN(p).Split()
-                n = 0
-                For w = 0 To TempBit.Length - 1
-                    If Char.IsLetterOrDigit(TempBit(w)) Or
-                                    Char.IsPunctuation(TempBit(w)) Then
-                        If n = 0 Then
-                            LocationX = CInt(TempBit(w)) + j
-                        Else
-                            MeshChk.NorVec(1, LocationX - LoNo, n) = CDbl(TempBit(w))
-                            MeshChk.NorVec(1, LocationX, n) = CDbl(TempBit(w)) * If(n = 2, -1, 1)
-                            If n = 3 Then Exit For
-                        End If
-                        n = n + 1
-                    End If
+                LocationX = TextNumber(TempBit, 0) + j
+                For n = 1 To 3
+                    MeshChk.NorVec(1, LocationX - LoNo, n) = TextNumber(TempBit, n)
+                    MeshChk.NorVec(1, LocationX, n) = TextNumber(TempBit, n) * If(n = 2, -1, 1)
                 Next
             Next
 

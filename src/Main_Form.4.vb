@@ -389,18 +389,16 @@ Partial Public Class Main_Form
         ' An empty path creates nothing. A folder without General gets one created. A folder
         ' without ProjStat begins as the program's start leaves it: every status zero, the lists
         ' empty and Run disabled.
-        If Not My.Computer.FileSystem.FileExists(FolderAdd + "\General\ProjStat") Then
-            ReDim SetChk.Status(4) : SetChk.Sel_Inter = 0 : Arrangement_List()
+        If My.Computer.FileSystem.FileExists(FolderAdd + "\General\ProjStat") Then
+            ReadProjStatus()
+        Else
+            ReDim SetChk.Status(4) : SetChk.Sel_Inter = 0
             List_ModelInfor.Items.Clear() : List_WaveLgt.Items.Clear() : List_WaveDirect.Items.Clear()
             Btn_RunExe.Enabled = False : Btn_StopExe.Enabled = False
         End If
+        Arrangement_List()
         If My.Computer.FileSystem.DirectoryExists(FolderAdd) Then
-            If My.Computer.FileSystem.DirectoryExists(FolderAdd + "\General") Then
-                If My.Computer.FileSystem.FileExists(FolderAdd + "\General\ProjStat") Then
-                    ReadProjStatus()
-                    Arrangement_List()
-                End If
-            Else
+            If Not My.Computer.FileSystem.DirectoryExists(FolderAdd + "\General") Then
                 My.Computer.FileSystem.CreateDirectory(FolderAdd + "\General")
             End If
         Else

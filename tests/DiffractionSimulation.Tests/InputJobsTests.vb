@@ -66,6 +66,7 @@ Public Class InputJobsTests
                    Dim m = Project.OpenModels()
                    m.Shiphull.Checked = True : m.Ship_OffSFile.Text = "" : m.Ship_PanelFile.Text = ""
                    Assert.Contains("No Attached File", Project.Answer("OK", AddressOf m.Btn_Generate_Off.PerformClick))
+                   Assert.Null(m.MainFormDraw.Image)
                    Project.SaveEllipsoid(m)
                    Assert.NotNull(m.MainFormDraw.Image)
                    Project.SaveCylinder(m)

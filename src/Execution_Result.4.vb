@@ -77,7 +77,9 @@ Partial Public Class Execution_Result
     ''' </summary>
     Private Sub DrawGraph_1(ByVal CtrLine)
         ' draw a graph to show Y data
+        Dim OldImage As Image = PictureBox_Graph.Image
         PictureBox_Graph.Image = Nothing
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         ' With no steps the picture stays cleared and nothing is drawn.
         If CInt(Wlength(0)) = 0 Then Exit Sub
 
@@ -226,6 +228,7 @@ Partial Public Class Execution_Result
         X2 = PrtPoint - 10 : Y2 = YP + 10
         objGraphic.DrawLine(Mypen, X1, Y1, X2, Y2)
 
+        objGraphic.Dispose() : Mypen.Dispose() : MypenGray.Dispose() : Mybrush.Dispose()
         PictureBox_Graph.Image = objBitmap                         ' Draw
         PictureBox_Graph.BackgroundImage = Nothing
     End Sub
@@ -235,7 +238,9 @@ Partial Public Class Execution_Result
     ''' </summary>
     Private Sub DrawGraph_2(ByVal CtrLine)
         ' draw a graph to show two Y data
+        Dim OldImage As Image = PictureBox_Graph.Image
         PictureBox_Graph.Image = Nothing
+        If OldImage IsNot Nothing Then OldImage.Dispose()
         If CInt(Wlength(0)) = 0 Then Exit Sub
 
         Dim objBitmap As Bitmap
@@ -386,6 +391,7 @@ Partial Public Class Execution_Result
         objGraphic.DrawLine(MypenRed, X1, Y1, X2, Y2)
 
 
+        objGraphic.Dispose() : Mypen.Dispose() : MypenRed.Dispose() : MypenGray.Dispose() : Mybrush.Dispose()
         PictureBox_Graph.Image = objBitmap                         ' Draw
         PictureBox_Graph.BackgroundImage = Nothing
     End Sub

@@ -127,6 +127,12 @@ Partial Public Class Execution_Result
         Dim Frecfile As String
 
         Frecfile = FolderAdd + "\Model_" + CStr(ImCtr.Bnum) + "\ImageStore\ImageCond"
+        If Not My.Computer.FileSystem.FileExists(Frecfile) Then
+            Bn = -1
+            WLN = -1
+            WAN = -1
+            Exit Sub
+        End If
 
         Dim reader = New StreamReader(Frecfile)
         Record = reader.ReadToEnd()

@@ -147,7 +147,8 @@ Public Class ResultsTests
     ''' <summary>
     ''' Execution Result from the input list, then Show Image with Pressure Distribution: each panel
     ''' is coloured from the pressure file of the chosen wave length and heading, red growing with
-    ''' the pressure amplitude (255 at the largest), and the mesh view opens.
+    ''' the pressure amplitude (255 at the largest), and the mesh view opens. The motion animation
+    ''' builds its frame store again where an earlier one stopped before writing ImageCond.
     ''' </summary>
     <Fact>
     Sub ShowImageColoursEachPanelByItsPressure()
@@ -170,6 +171,14 @@ Public Class ResultsTests
                    For k = 1 To panels
                        Assert.InRange(ImCtr.PresColor(1, k, 1), amplitude(k - 1) / amplitude.Max() * 255 - 1, amplitude(k - 1) / amplitude.Max() * 255 + 1)
                    Next
+
+                   ' A store left without ImageCond by an animation that never finished is built again.
+                   Dim store = Path.Combine(P.Folder, "Model_1", "ImageStore")
+                   Directory.CreateDirectory(store)
+                   view.Combo_VisualTypeV.SelectedItem = "Motion Animation"
+                   view.Combo_Wavelength.SelectedIndex = 0
+                   view.Image.PerformClick()
+                   Assert.True(File.Exists(Path.Combine(store, "ImageCond")))
                    Project.CloseAll()
                End Sub)
     End Sub

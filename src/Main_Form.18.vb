@@ -102,7 +102,7 @@ Partial Public Class Main_Form
             VMT1(1) = 0
             UMT1(2) = 0
             VMT1(2) = Sqrt(D2SQ)
-            UMT1(3) = Sqrt(D1SQ)
+            UMT1(3) = Sign(1 - TPAR) * Sqrt(D1SQ)
             VMT1(3) = 0
             ' Repeating the first corner as entry 4 closes the triangle, so edge 3 runs from I1
             ' back to I3. Entry 0 of these arrays is never used.
@@ -243,7 +243,7 @@ Partial Public Class Main_Form
             VMT1(1) = 0
             UMT1(2) = 0
             VMT1(2) = Sqrt(D2SQ)
-            UMT1(3) = Sqrt(D1SQ)
+            UMT1(3) = Sign(1 - TPAR) * Sqrt(D1SQ)
             VMT1(3) = 0
             UMT1(4) = UMT1(1)
             VMT1(4) = VMT1(1)
@@ -362,7 +362,7 @@ Partial Public Class Main_Form
             VMT1(1) = 0
             UMT1(2) = 0
             VMT1(2) = Sqrt(D2SQ)
-            UMT1(3) = Sqrt(D1SQ)
+            UMT1(3) = Sign(1 - TPAR) * Sqrt(D1SQ)
             VMT1(3) = 0
             UMT1(4) = UMT1(1)
             VMT1(4) = VMT1(1)
@@ -481,7 +481,7 @@ Partial Public Class Main_Form
             VMT1(1) = 0
             UMT1(2) = 0
             VMT1(2) = Sqrt(D2SQ)
-            UMT1(3) = Sqrt(D1SQ)
+            UMT1(3) = Sign(1 - TPAR) * Sqrt(D1SQ)
             VMT1(3) = 0
             UMT1(4) = UMT1(1)
             VMT1(4) = VMT1(1)

@@ -115,13 +115,13 @@ Partial Public Class Main_Form
             DD13 = (XTR(7 - 3 * I) - XR) ^ 2 + (YTR(7 - 3 * I) - YR) ^ 2 + (ZTR(7 - 3 * I) - ZR) ^ 2
 
             ' Local corners: the origin corner lies on the x axis, left of the foot when S > 0.
-            ' Corner I+1 sits at (0, height) and corner 3*I-2 at (sqrt(DD12), 0). Entry 4 repeats
-            ' entry 1 to close the three edges.
+            ' Corner I+1 sits at (0, height) and corner 3*I-2 on the x axis, right of the foot when
+            ' S < 1. Entry 4 repeats entry 1 to close the three edges.
             XL(1) = -1 * Math.Sign(S) * Math.Sqrt(DD13)
             YL(1) = 0
             XL(2) = 0
             YL(2) = Math.Sqrt(DD34)
-            XL(3) = Math.Sqrt(DD12)
+            XL(3) = Math.Sign(1 - S) * Math.Sqrt(DD12)
             YL(3) = 0
 
             XL(4) = XL(1)

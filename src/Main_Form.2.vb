@@ -58,8 +58,13 @@ Partial Public Class Main_Form
 
         ' The left splitter is placed 10 px below the bottom of the output group box. The
         ' SplitterDistance setter throws if the value falls outside the range that the container
-        ' size and panel minimum sizes allow.
-        Me.SplitContainer_Left.SplitterDistance = Me.GroupBox_Output.Location.Y + Me.GroupBox_Output.Height + 10
+        ' size and panel minimum sizes allow, so the value is kept inside that range and is not
+        ' set when the container is too small to hold both panels.
+        Dim leftSplit As Integer = Me.GroupBox_Output.Location.Y + Me.GroupBox_Output.Height + 10
+        Dim leftMax As Integer = Me.SplitContainer_Left.Height - Me.SplitContainer_Left.Panel2MinSize - Me.SplitContainer_Left.SplitterWidth
+        If leftMax >= Me.SplitContainer_Left.Panel1MinSize Then
+            Me.SplitContainer_Left.SplitterDistance = Math.Min(leftSplit, leftMax)
+        End If
     End Sub
 
 End Class

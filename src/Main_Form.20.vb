@@ -296,6 +296,7 @@ Partial Public Class Main_Form
 
 			For LX = 1 To IP
 				TEMP1 = 0
+				ES(LX) = 0
 
 				If TEMP1 < Math.Abs(ZS(LX).Real) Then
 					TEMP1 = Math.Abs(ZS(LX).Real)

@@ -274,7 +274,7 @@ Partial Public Class Main_Form
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         ' The total task count is models times Wlength(0). For example, 3 models with Wlength(0) =
         ' 5 show "0/15".
-        ToolStripLabel1.Text = "Completed Task: " & "0" & "/" & SetChk.Status(1) * Wlength(0)
+        Me.Invoke(New MethodInvoker(Sub() ToolStripLabel1.Text = "Completed Task: " & "0" & "/" & SetChk.Status(1) * Wlength(0)))
 
         Execution_Control()
 
@@ -288,11 +288,18 @@ Partial Public Class Main_Form
     End Sub
 
     ''' <summary>
-    ''' Runs after a normal end, an error or a cancel alike, so results are exported even after
-    ''' Stop.
+    ''' Runs after a normal end, an error or a cancel alike. Results are exported after a normal
+    ''' end or Stop, but not after an error.
     ''' </summary>
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object,
                                                                ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            MsgBox("Work Failed: " & e.Error.Message)
+            ToolStripLabel1.Text = ""
+            ToolStripProgressBar1.Value = 0
+            Exit Sub
+        End If
+
         ' Interaction forces need the user's selection and at least two models.
         If SetChk.Sel_Inter = 1 And SetChk.Status(1) > 1 Then
             Interaction_Forc_Cal()

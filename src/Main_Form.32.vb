@@ -281,11 +281,12 @@ Partial Public Class Main_Form
             If WAmpMax < Abs(RadWav.WampCol(2, ISeg, 1)) Then WAmpMax = Abs(RadWav.WampCol(2, ISeg, 1))
         Next
         '-----------------------------------------------------------------------------------------------------------------------
+        If WAmpMax = 0 Then WAmpMax = 1
         For ISeg = 1 To NNum * NNum                     '--  Map the intensity into RGB values ---------------------
             RadWav.X(1, ISeg) = VPointX(ISeg) : RadWav.Y(1, ISeg) = VPointY(ISeg)  '-------------------------------------
             ' Maps intensity from -WAmpMax..+WAmpMax onto 0..254 (e.g. -WAmpMax gives 0, 0 gives
-            ' 127). If every point was skipped, WAmpMax stays 0 and this divides 0 by 0, giving
-            ' NaN.
+            ' 127). If every intensity was zero, WAmpMax is set to 1 above, so every value maps
+            ' to 127.
             RadWav.WampCol(1, ISeg, 1) = 127 + 127.0 * RadWav.WampCol(1, ISeg, 1) / WAmpMax
         Next
         For ISeg = 1 To AreaSize * AreaSize

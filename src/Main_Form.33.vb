@@ -42,16 +42,18 @@ Partial Public Class Main_Form
         iterationcount = 0
 
         Do
-            ' xr starts at 0, so the first error is 100 percent unless the first midpoint is 0.
+            ' xr starts at 0, so the first error is 100 percent.
             xrold = xr
             'Interval halving 
             xr = (xl + xu) / 2
             fxr = A1 * (xr ^ 3) + A2 * (xr ^ 2) + A3 * xr + A4
             iterationcount = iterationcount + 1
 
-            ' ea keeps its previous value when xr is 0.
+            ' ea is set to 100 percent when xr is 0.
             If xr <> 0 Then
                 ea = Math.Abs((xr - xrold) / xr) * 100
+            Else
+                ea = 100
             End If
 
             'Test for approach to negative and positive roots 
@@ -134,6 +136,8 @@ Partial Public Class Main_Form
 
             If xr <> 0 Then
                 ea = Math.Abs((xr - xrold) / xr) * 100
+            Else
+                ea = 100
             End If
 
             'Test for approach to negative and positive roots 

@@ -199,9 +199,9 @@ Partial Public Class Main_Form
 		'Obtaining all of the prelimary sum of the characterized vectors
 		For K44 = 1 To XP(0)
 
-			MQ(K44) = Math.Atan2(YP(K44), XP(K44))
+			MQ(K44) = Math.Atan2(Math.Abs(YP(K44)), XP(K44))
 			NPQ(K44) = VNDS(1, K44)
-			NS(K44) = VNDS(2, K44)
+			NS(K44) = If(YP(K44) < 0, -VNDS(2, K44), VNDS(2, K44))
 			ZMQ = ZMQ + ZP(K44) * VNDS(1, K44)
 			ZR2 = ZR2 + XP(K44) * VNDS(3, K44)
 			ZFX = ZFX + ZP(K44) * VNDS(2, K44)
@@ -243,11 +243,11 @@ Partial Public Class Main_Form
 
 		'Modifying the projected coordiantes onto the Filter Plane according to the percentage of each Characterized Vector
 		MKMIN = (RadPot.PlaneDst(MNUM, 1) * Math.Tan(PI / 2 - RadPot.PlaneNor(MNUM, 1)))
-		MKMAX = (RadPot.PlaneDst(MNUM, 1) * Math.Tan(RadPot.PlaneNor(MNUM, 2) - PI / 2))
+		MKMAX = (RadPot.PlaneDst(MNUM, 2) * Math.Tan(RadPot.PlaneNor(MNUM, 2) - PI / 2))
 
 		For C1 = 1 To XP(0)
 
-			' Atan2 returns angles in (-π, π], so points below the X axis also go to segment 1.
+			' Points below the X axis are mirrored onto the upper half, normals too, so MQ lies in [0, π].
 			If (MQ(C1) <= PI / 2) Then
 				MCOR = ((MKMIN + RadPot.PlaneDst(MNUM, 1) * Math.Tan(RadPot.PlaneNor(MNUM, 1) - MQ(C1))) / RadPot.PlaneSegLgt(MNUM, 1))
 				' Ceiling turns the distance along the segment into a 1-based slot, so 1.2 segment
@@ -258,7 +258,7 @@ Partial Public Class Main_Form
 				RadPot.PlaneSegForX(MNUM, 1, MCOR) = RadPot.PlaneSegForX(MNUM, 1, MCOR) + NPQ(C1)
 				RadPot.PlaneSegForY(MNUM, 1, MCOR) = RadPot.PlaneSegForY(MNUM, 1, MCOR) + NS(C1)
 			Else
-				MCOR = ((MKMAX + RadPot.PlaneDst(MNUM, 1) * Math.Tan(MQ(C1) - RadPot.PlaneNor(MNUM, 2))) / RadPot.PlaneSegLgt(MNUM, 2))
+				MCOR = ((MKMAX + RadPot.PlaneDst(MNUM, 2) * Math.Tan(MQ(C1) - RadPot.PlaneNor(MNUM, 2))) / RadPot.PlaneSegLgt(MNUM, 2))
 				MCOR = CInt(Math.Ceiling(MCOR))
 				RadPot.PlaneSegForX(MNUM, 2, MCOR) = RadPot.PlaneSegForX(MNUM, 2, MCOR) + NPQ(C1)
 				RadPot.PlaneSegForY(MNUM, 2, MCOR) = RadPot.PlaneSegForY(MNUM, 2, MCOR) + NS(C1)

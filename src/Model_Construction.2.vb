@@ -114,19 +114,7 @@ Partial Public Class Model_Construction
         modify_hydrosta.Enabled = False
     End Sub
     Private Sub update_hydrosta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles update_hydrosta.Click
-        EXP_CB.Enabled = False
-        EXP_CW.Enabled = False
-        EXP_KXX.Enabled = False
-        EXP_KYY.Enabled = False
-        EXP_KZZ.Enabled = False
-        EXP_GML.Enabled = False
-        EXP_GMT.Enabled = False
-        EXP_Len.Enabled = False
-        EXP_BRD.Enabled = False
-        Exp_Vol.Enabled = False
-        EXP_WAREA.Enabled = False
-
-        ' CDbl throws on empty or non-numeric text, leaving the fields disabled and the buttons
+        ' CDbl throws on empty or non-numeric text, leaving the fields enabled and the buttons
         ' unchanged.
         LEN = CDbl(EXP_Len.Text)
         BRD = CDbl(EXP_BRD.Text)
@@ -148,6 +136,17 @@ Partial Public Class Model_Construction
         DNON = LEN ^ 2 / WAREA
         AWLVOL = WAREA * LEN / VOL
 
+        EXP_CB.Enabled = False
+        EXP_CW.Enabled = False
+        EXP_KXX.Enabled = False
+        EXP_KYY.Enabled = False
+        EXP_KZZ.Enabled = False
+        EXP_GML.Enabled = False
+        EXP_GMT.Enabled = False
+        EXP_Len.Enabled = False
+        EXP_BRD.Enabled = False
+        Exp_Vol.Enabled = False
+        EXP_WAREA.Enabled = False
         update_hydrosta.Enabled = False
         modify_hydrosta.Enabled = True
     End Sub
@@ -244,14 +243,16 @@ Partial Public Class Model_Construction
                 .AppendLine("Initial_Sway_Position: " & Post_Sway.Text)
                 .AppendLine("Heading_Angle: " & HeadAngle.Text)
 
-                ' This check and the list entry below have no ship hull branch, so a ship hull
-                ' falls to "No Define Model".
+                ' This check and the list entry below record the model type, or
+                ' "No Define Model" when none is checked.
                 If ELLIPSOID.Checked = True Then
                     .AppendLine("Ellipsoid")
                 ElseIf CYLINDER.Checked = True Then
                     .AppendLine("Cylinder")
                 ElseIf SEMI_SUB.Checked = True Then
                     .AppendLine("Semi-Submersible")
+                ElseIf Shiphull.Checked = True Then
+                    .AppendLine("Ship Hull")
                 Else
                     .AppendLine("No Define Model")
                 End If
@@ -270,6 +271,8 @@ Partial Public Class Model_Construction
             objLI.SubItems.Add("Cylinder")
         ElseIf SEMI_SUB.Checked = True Then
             objLI.SubItems.Add("Semi-Submersible")
+        ElseIf Shiphull.Checked = True Then
+            objLI.SubItems.Add("Ship Hull")
         Else
             objLI.SubItems.Add("No Define Model")
         End If

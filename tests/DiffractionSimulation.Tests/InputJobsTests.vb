@@ -77,10 +77,14 @@ Public Class InputJobsTests
                    m.Ship_OffSFile.Text = offsets : m.Ship_PanelFile.Text = panels
                    m.Btn_Generate_Off.PerformClick()
                    m.modify_hydrosta.PerformClick()
+                   ' An empty field refuses the update and stays open to be filled.
+                   m.EXP_Len.Text = ""
+                   Assert.Throws(Of InvalidCastException)(AddressOf m.update_hydrosta.PerformClick)
+                   Assert.True(m.EXP_Len.Enabled)
                    m.EXP_Len.Text = "40" : m.EXP_BRD.Text = "20" : m.Exp_Vol.Text = "4000" : m.EXP_WAREA.Text = "800"
                    m.update_hydrosta.PerformClick()
                    m.Save_Model.PerformClick()
-                   Assert.Equal({"Ellipsoid", "Cylinder", "Semi-Submersible", "No Define Model"}, Column(m.List_ModelCreated))
+                   Assert.Equal({"Ellipsoid", "Cylinder", "Semi-Submersible", "Ship Hull"}, Column(m.List_ModelCreated))
                    m.Btm_CloseForm.PerformClick()
 
                    Assert.Equal({"Model 1", "Model 2", "Model 3", "Model 4"}, main.ComboB_Model_Sel.Items.Cast(Of String)())

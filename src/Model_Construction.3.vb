@@ -92,7 +92,9 @@ Partial Public Class Model_Construction
 
         g.Dispose()
 
+        Dim oldImage As Image = MainFormDraw.Image
         MainFormDraw.Image = bmap
+        If oldImage IsNot Nothing Then oldImage.Dispose()
 
     End Sub
     Private Sub MainFormDraw_ClientSizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MainFormDraw.ClientSizeChanged
@@ -183,6 +185,8 @@ Partial Public Class Model_Construction
 
                     qPoints1 = New PointF() {StartPoint1, EndPoint1}
                     g.DrawPolygon(Myline, qPoints1)
+                    Myline.Dispose()
+                    myBrush.Dispose()
                 Next
             Next
         Next y

@@ -42,6 +42,8 @@ Partial Public Class Model_Construction
                     P0 = New PointF(XX(n, i, L(NIDT, 3)), ZZ(n, i, L(NIDT, 3)))
                     P1 = New PointF(XX(n, i, L(NIDT, 4)), ZZ(n, i, L(NIDT, 4)))
                     g.DrawPolygon(DDS, New PointF() {P0, P1})
+                    DDS.Dispose()
+                    Brush5.Dispose()
                 Next NIDT
             Next i
         Next n

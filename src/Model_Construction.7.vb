@@ -35,21 +35,20 @@ Partial Public Class Model_Construction
         WAREA = PI * Col_Radius ^ 2 * 4
         CW = WAREA / (Pont_Len * 2) / (2 * (Pont_Radius + Col_Pos))
 
+        ' GML and GMB below read OG, so the centroid is computed first.
+        OG = (Vol1 * 4 * Col_Hei / 2 + (Vol2 * 2 * 2 + Vol3 * 2) * (Col_Hei + Pont_Hei / 2)) / VOL
+
         'GML
         TmpX = (PI / 4 * Col_Radius ^ 4 + PI * Col_Radius ^ 2 * Col_Pos ^ 2) * 4 / VOL
 
         ' Columns count at half their height and the pontoon parts at Col_Hei+Pont_Hei/2.
-        TmpY = (Vol1 * Col_Hei / 2 + (Vol2 + Vol3) * (Col_Hei + Pont_Hei / 2)) / VOL
+        TmpY = (Vol1 * 4 * Col_Hei / 2 + (Vol2 * 2 * 2 + Vol3 * 2) * (Col_Hei + Pont_Hei / 2)) / VOL
         GMT = TmpY + TmpX - Col_Hei - Pont_Hei
         GML = GMT + OG
         'GMT
         TmpX = (PI / 4 * Col_Radius ^ 4 + PI * Col_Radius ^ 2 * Pont_Pos ^ 2) * 4 / VOL
         GMT = TmpY + TmpX - Col_Hei - Pont_Hei
         GMB = GMT + OG
-
-        ' GML and GMB above read OG before this line, so a second call adds this centroid instead
-        ' of the earlier value.
-        OG = (Vol1 * Col_Hei / 2 + (Vol2 + Vol3) * (Col_Hei + Pont_Hei / 2)) / VOL
 
 
         'Radii-of-gyration

@@ -90,7 +90,10 @@ Public Class InputJobsTests
                    Assert.Equal({"Model 1", "Model 2", "Model 3", "Model 4"}, main.ComboB_Model_Sel.Items.Cast(Of String)())
                    Assert.Equal("Mesh_Information: 32", Lines(folder, "Model_1", "MeshInfor")(4 + 45))
                    Assert.Equal("Model_Number 4", Lines(folder, "General", "ProjStat")(0))
-                   Assert.Equal({"Length: 0.4765", "Semi-Submersible"}, Lines(folder, "Model_3", "Hydrostatic").Where(Function(l, i) i = 0 Or i = 18))
+                   Dim semi = Lines(folder, "Model_3", "Hydrostatic")
+                   Assert.Equal({"Length: 0.4765", "Semi-Submersible"}, semi.Where(Function(l, i) i = 0 Or i = 18))
+                   ' The centroid counts all four columns, pontoon ends and both boxes, and GML takes this one, not the cylinder's.
+                   Assert.Equal({"OG: 0.16345", "GML: 0.27220"}, {semi(7), semi(8)}.Select(Function(l) l.Split(" "c)(0) & " " & CDbl(l.Split(" "c)(1)).ToString("0.00000")))
                    Dim ship = Lines(folder, "Model_4", "Hydrostatic")
                    Assert.Equal({"Length: 40", "Breadth: 20"}, ship.Take(2))
                    Assert.Equal("Volume: 4000", ship(10))

@@ -96,9 +96,7 @@ Public Class MathPic
     End Function
 
     Function tanh(ByVal p As Double) As Double
-        ' Above about 709, Exp overflows and the result is NaN.
-        Dim XC As Double = Math.Exp(p), YC As Double = Math.Exp(-p)
-        tanh = (XC - YC) / (XC + YC)
+        tanh = Math.Tanh(p)
     End Function
 
     Public Function Max(ByVal Values() As Single, ByVal ND As Double) As Double

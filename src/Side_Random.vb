@@ -246,6 +246,7 @@ Public Class Side_Random
                         pPnts = New PointF() {G2P1, G2P2}
 
                         G.DrawPolygon(sng, pPnts)
+                        sng.Dispose()
                     Next jj
                 Next j
             End If
@@ -267,12 +268,12 @@ Public Class Side_Random
             Next
 
             For jj = 1 To MeshChk.Panel(t, 0, 0)    'Cal Angle
-                ' Per-panel shading angle from the normal of model 1, turned by the bar angles
+                ' Per-panel shading angle from the normal of model t, turned by the bar angles
                 ' without the fixed offsets.
-                AtanX = MeshChk.NorVec(1, jj, 1) + MeshChk.NorVec(1, jj, 2) + MeshChk.NorVec(1, jj, 3)
-                xgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(1, jj, 1), AtanX) + XRad
-                ygNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(1, jj, 2), AtanX) + YRad
-                mgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(1, jj, 3), AtanX) + ZRad
+                AtanX = MeshChk.NorVec(t, jj, 1) + MeshChk.NorVec(t, jj, 2) + MeshChk.NorVec(t, jj, 3)
+                xgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(t, jj, 1), AtanX) + XRad
+                ygNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(t, jj, 2), AtanX) + YRad
+                mgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(t, jj, 3), AtanX) + ZRad
                 ' Slot (0, 0, jj) holds the angle for this side; Hull_Pt writes its mirrored side
                 ' into (0, 1, jj).
                 AvgAng(0, 0, jj) = ((Math.PI / 4 * xgNo(0, 0, jj)) + -(Math.PI / 4 * ygNo(0, 0, jj)) + (-Math.PI / 3 * mgNo(0, 0, jj))) / (Math.Pow((xgNo(0, 0, jj) ^ 2) + (ygNo(0, 0, jj) ^ 2) + (mgNo(0, 0, jj) ^ 2), 0.5) * 1.52653963635679)
@@ -461,6 +462,7 @@ Public Class Side_Random
                         pPnts = New PointF() {G2P1, G2P2}
 
                         G.DrawPolygon(sng, pPnts)
+                        sng.Dispose()
 
                     Next jj
                 Next j
@@ -473,11 +475,11 @@ Public Class Side_Random
             Next i
 
             For jj = 1 To MeshChk.Panel(t, 0, 0)
-                AtanX = MeshChk.NorVec(1, jj, 1) + MeshChk.NorVec(1, jj, 2) + MeshChk.NorVec(1, jj, 3)
-                xgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(1, jj, 1), AtanX) + XRad
+                AtanX = MeshChk.NorVec(t, jj, 1) + MeshChk.NorVec(t, jj, 2) + MeshChk.NorVec(t, jj, 3)
+                xgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(t, jj, 1), AtanX) + XRad
                 ' The Y angle is negated to match the reflected mesh.
-                ygNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(1, jj, 2), AtanX) * -1 + YRad
-                zgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(1, jj, 3), AtanX) + ZRad
+                ygNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(t, jj, 2), AtanX) * -1 + YRad
+                zgNo(0, 0, jj) = Math.Atan2(MeshChk.NorVec(t, jj, 3), AtanX) + ZRad
                 AvgAng(0, 1, jj) = ((Math.PI / 4 * xgNo(0, 0, jj)) + -(Math.PI / 4 * ygNo(0, 0, jj)) + (-Math.PI / 3 * zgNo(0, 0, jj))) / (Math.Pow((xgNo(0, 0, jj) ^ 2) + (ygNo(0, 0, jj) ^ 2) + (zgNo(0, 0, jj) ^ 2), 0.5) * 1.52653963635679)
             Next
 

@@ -122,7 +122,7 @@ Public Class TheoriticalModel
                     'DampingRatio(%) NaturalPeriod(Sec) Multiplier
                     sb.AppendLine("DampingRatio(%) NaturalPeriod(Sec) Multiplier")
 
-                    sb.AppendLine(List_ModelData.Items(i - 1).SubItems(1).Text & " " & List_ModelData.Items(i - 1).SubItems(2).Text & " " & List_ModelData.Items(i - 1).SubItems(3).Text)
+                    sb.AppendLine(List_ModelData.Items(i - 1).SubItems(1).Text & " " & If(List_ModelData.Items(i - 1).SubItems(2).Text = "", "0", List_ModelData.Items(i - 1).SubItems(2).Text) & " " & List_ModelData.Items(i - 1).SubItems(3).Text)
 
                     outputFile.Write(CrLfText(sb.ToString()))
                 End Using

@@ -151,6 +151,7 @@ Public Class InputJobsTests
                    Dim refused = Project.Answer("OK", AddressOf theory.ConfirmMath.PerformClick)
                    Assert.Contains("Please Give all Viscous Damping Data", refused)
                    theory.List_ModelData.Items(0).Focused = True
+                   theory.NatFre.Text = ""
                    theory.Btn_AddViscous.PerformClick()
                    theory.ConfirmMath.PerformClick()
                    Assert.Equal("Diffraction Potential Theory With Viscous Damping Correction" & vbNewLine &
@@ -159,7 +160,9 @@ Public Class InputJobsTests
                    Assert.Equal("2.5 8 1.5", Lines(folder, "Model_2", "ViscousData")(1))
                    Assert.Equal({"Theory_Sel 2", "Calculation_Status 0", "Interaction 1"}, Lines(folder, "General", "ProjStat").Skip(2).Take(3))
                    Project.Insert("Mathematical Model")
-                   Assert.Equal({"2", "2.5", "8", "1.5"}, MyProject.Forms.TheoriticalModel.List_ModelData.Items(1).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))
+                   For Each row In {({"2", "2.5", "8", "1.5"}), ({"1", "2.5", "0", "1.5"})}
+                       Assert.Equal(row, MyProject.Forms.TheoriticalModel.List_ModelData.Items(CInt(row(0)) - 1).SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(c) c.Text))
+                   Next
                    Project.CloseAll()
                End Sub)
     End Sub

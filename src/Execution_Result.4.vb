@@ -397,9 +397,9 @@ Partial Public Class Execution_Result
     End Sub
 
     ''' <summary>
-    ''' Returns the Post-th character, counting from 0, among the letters, digits and punctuation in
-    ''' General. Spaces and symbols are skipped and not counted. Only one character is read, so a
-    ''' number longer than one character is never returned whole.
+    ''' Returns the Post-th token of General, counting from 0, as a Double. General is a line split
+    ''' at spaces; only tokens that start with a letter, digit or punctuation are counted, so the
+    ''' empty tokens between repeated spaces are skipped.
     ''' </summary>
     Private Function TextNumber(ByVal General, ByVal Post)
         '   General is the compound
@@ -417,7 +417,7 @@ Partial Public Class Execution_Result
                 End If
             End If
         Next
-        ' If General has no more than Post counted characters, the result is 0.
+        ' If General has no more than Post counted tokens, the result is 0.
         Return Afloat
     End Function
 End Class

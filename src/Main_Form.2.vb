@@ -60,10 +60,9 @@ Partial Public Class Main_Form
         ' SplitterDistance setter throws if the value falls outside the range that the container
         ' size and panel minimum sizes allow, so the value is kept inside that range and is not
         ' set when the container is too small to hold both panels.
-        Dim leftSplit As Integer = Me.GroupBox_Output.Location.Y + Me.GroupBox_Output.Height + 10
         Dim leftMax As Integer = Me.SplitContainer_Left.Height - Me.SplitContainer_Left.Panel2MinSize - Me.SplitContainer_Left.SplitterWidth
         If leftMax >= Me.SplitContainer_Left.Panel1MinSize Then
-            Me.SplitContainer_Left.SplitterDistance = Math.Min(leftSplit, leftMax)
+            Me.SplitContainer_Left.SplitterDistance = Math.Min(Me.GroupBox_Output.Location.Y + Me.GroupBox_Output.Height + 10, leftMax)
         End If
     End Sub
 

@@ -2,7 +2,7 @@ Imports System.Numerics
 Imports Diffraction_Simulation.My
 
 ''' <summary>
-''' The corrections and the multi-body interaction (JOBS.md 10 and 11), run from the main window on
+''' The corrections and the multi-body interaction, run from the main window on
 ''' coarse cylinders (diameter 1, draught 0.3) whose heave resonance lies near the wave length 4,
 ''' the interaction one beside an ellipsoid.
 ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports Diffraction_Simulation.My
 
-''' <summary>The input jobs, each driven from the main window as a user would (JOBS.md 2 to 8).</summary>
+''' <summary>The input jobs, each driven from the main window as a user would.</summary>
 Public Class InputJobsTests
 
     Private Shared Function Lines(folder As String, ParamArray parts As String()) As String()

@@ -42,7 +42,7 @@ Public Class RunProject
     End Sub
 End Class
 
-''' <summary>The export, the results viewer and its pressure image (JOBS.md 12 and 13), on the run above.</summary>
+''' <summary>The export, the results viewer and its pressure image, on the run above.</summary>
 Public Class ResultsTests
     Implements IClassFixture(Of RunProject)
 

@@ -175,6 +175,9 @@ Partial Public Class Main_Form
             My.Computer.FileSystem.CreateDirectory(sPath)
         Next
         ' The folders are recreated before the worker starts so that it can write into them.
+        ' The total task count is models times Wlength(0). For example, 3 models with Wlength(0) =
+        ' 5 show "0/15". It is shown here, on the UI thread, before the worker starts.
+        ToolStripLabel1.Text = "Completed Task: " & "0" & "/" & SetChk.Status(1) * Wlength(0)
         BackgroundWorker1.RunWorkerAsync()
     End Sub
 

@@ -272,10 +272,6 @@ Partial Public Class Main_Form
     End Sub
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
-        ' The total task count is models times Wlength(0). For example, 3 models with Wlength(0) =
-        ' 5 show "0/15".
-        Me.Invoke(New MethodInvoker(Sub() ToolStripLabel1.Text = "Completed Task: " & "0" & "/" & SetChk.Status(1) * Wlength(0)))
-
         Execution_Control()
 
     End Sub

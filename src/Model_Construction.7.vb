@@ -35,14 +35,15 @@ Partial Public Class Model_Construction
         WAREA = PI * Col_Radius ^ 2 * 4
         CW = WAREA / (Pont_Len * 2) / (2 * (Pont_Radius + Col_Pos))
 
-        ' GML and GMB below read OG, so the centroid is computed first.
+        ' GML and GMB below read OG, so the centroid is computed first. Columns count at half their
+        ' height and the pontoon parts at Col_Hei+Pont_Hei/2.
         OG = (Vol1 * 4 * Col_Hei / 2 + (Vol2 * 2 * 2 + Vol3 * 2) * (Col_Hei + Pont_Hei / 2)) / VOL
 
         'GML
         TmpX = (PI / 4 * Col_Radius ^ 4 + PI * Col_Radius ^ 2 * Col_Pos ^ 2) * 4 / VOL
 
-        ' Columns count at half their height and the pontoon parts at Col_Hei+Pont_Hei/2.
-        TmpY = (Vol1 * 4 * Col_Hei / 2 + (Vol2 * 2 * 2 + Vol3 * 2) * (Col_Hei + Pont_Hei / 2)) / VOL
+        ' The metacentric heights take the same centroid.
+        TmpY = OG
         GMT = TmpY + TmpX - Col_Hei - Pont_Hei
         GML = GMT + OG
         'GMT

@@ -43,7 +43,7 @@ Partial Public Class Execution_Result
 
             ' Abs keeps the energy non-negative whatever the sign of the damping term.
             ImCtr.EnerMot(ii) = Abs(Tmp1 * ((2 * PI / (Wlength(ImCtr.WLgt))) ^ 2) * (MoA ^ 2) * Wlength(ImCtr.WLgt))
-            ImCtr.WaveLPhs(ii) = MoP * 2 * PI / 180
+            ImCtr.WaveLPhs(ii) = MoP * PI / 180
         Next
 
     End Sub

@@ -172,6 +172,13 @@ Public Class ResultsTests
                        Assert.InRange(ImCtr.PresColor(1, k, 1), amplitude(k - 1) / amplitude.Max() * 255 - 1, amplitude(k - 1) / amplitude.Max() * 255 + 1)
                    Next
 
+                   ' Radiation Wave turns each mode's motion phase from degrees into radians.
+                   view.Combo_VisualTypeV.SelectedItem = "Radiation Wave"
+                   view.Image.PerformClick()
+                   For mode = 1 To 6
+                       Near(CDbl(P.Value("MOTPHA", 1, 2, 1, mode)) * Math.PI / 180, ImCtr.WaveLPhs(mode))
+                   Next
+
                    ' A store left without ImageCond by an animation that never finished is built again.
                    Dim store = Path.Combine(P.Folder, "Model_1", "ImageStore")
                    Directory.CreateDirectory(store)

@@ -13,11 +13,6 @@ Public Class UpdateHydrostatic
         ' CInt throws.
         Dim SMNUMBER As Integer = CInt(Shortened_Model.Remove(0, 6))
         path = project_path & "\Model_" & SMNUMBER & "\Hydrostatic"
-        If My.Computer.FileSystem.FileExists(path) Then
-            ' The old file is deleted before the text boxes are parsed, so a value that fails to
-            ' convert leaves this model with no Hydrostatic file.
-            My.Computer.FileSystem.DeleteFile(path)
-        End If
         Dim Used_Len As Double = EXP_Len.Text
         Dim Used_Vol As Double = Exp_Vol.Text
         Dim Used_Area As Double = EXP_WAREA.Text
@@ -30,30 +25,35 @@ Public Class UpdateHydrostatic
         Dnon = (Used_Len ^ 2) / Used_Area
         AWLVOL = (Used_Area * Used_Len) / Used_Vol
         Dim writingfile As New System.Text.StringBuilder
+        ' Putting all That has been written into one
+        writingfile.AppendLine("Length: " & EXP_Len.Text)
+        writingfile.AppendLine("Breadth: " & EXP_BRD.Text)
+        writingfile.AppendLine("CB: " & EXP_CB.Text)
+        writingfile.AppendLine("CW: " & EXP_CW.Text)
+        ' Radii, OG and metacentric heights are divided by length. For example, KXX 0.452 /
+        ' 0.954 ≈ 0.474.
+        writingfile.AppendLine("KXX: " & CDbl(EXP_KXX.Text) / Used_Len)
+        writingfile.AppendLine("KYY: " & CDbl(EXP_KYY.Text) / Used_Len)
+        writingfile.AppendLine("KZZ: " & CDbl(EXP_KZZ.Text) / Used_Len)
+        writingfile.AppendLine("OG: " & CDbl(OG_SEMI.Text) / Used_Len)
+        writingfile.AppendLine("GML: " & CDbl(EXP_GML.Text) / Used_Len)
+        writingfile.AppendLine("GMB: " & CDbl(EXP_GMT.Text) / Used_Len)
+        writingfile.AppendLine("Volume: " & Exp_Vol.Text)
+        writingfile.AppendLine("WaterplanArea: " & EXP_WAREA.Text)
+        writingfile.AppendLine("RNON: " & Rnon)
+        writingfile.AppendLine("DNON: " & Dnon)
+        writingfile.AppendLine("AWLVOL: " & AWLVOL)
+        writingfile.AppendLine("Initial_Surge_Position: " & Post_Surge.Text)
+        writingfile.AppendLine("Initial_Sway_Position: " & Post_Sway.Text)
+        writingfile.AppendLine("Heading_Angle: " & HeadAngle.Text)
+        writingfile.AppendLine(MType.MName)
+        writingfile.AppendLine("All Number Already non-dimensional except Initial_Surge_Position and Initial_Sway_Position")
+        ' The old file goes only once every box has converted, so a value that fails to convert
+        ' leaves this model's Hydrostatic file as it was.
+        If My.Computer.FileSystem.FileExists(path) Then
+            My.Computer.FileSystem.DeleteFile(path)
+        End If
         Using writer As StreamWriter = New StreamWriter(path)
-            ' Putting all That has been written into one
-            writingfile.AppendLine("Length: " & EXP_Len.Text)
-            writingfile.AppendLine("Breadth: " & EXP_BRD.Text)
-            writingfile.AppendLine("CB: " & EXP_CB.Text)
-            writingfile.AppendLine("CW: " & EXP_CW.Text)
-            ' Radii, OG and metacentric heights are divided by length. For example, KXX 0.452 /
-            ' 0.954 ≈ 0.474.
-            writingfile.AppendLine("KXX: " & CDbl(EXP_KXX.Text) / Used_Len)
-            writingfile.AppendLine("KYY: " & CDbl(EXP_KYY.Text) / Used_Len)
-            writingfile.AppendLine("KZZ: " & CDbl(EXP_KZZ.Text) / Used_Len)
-            writingfile.AppendLine("OG: " & CDbl(OG_SEMI.Text) / Used_Len)
-            writingfile.AppendLine("GML: " & CDbl(EXP_GML.Text) / Used_Len)
-            writingfile.AppendLine("GMB: " & CDbl(EXP_GMT.Text) / Used_Len)
-            writingfile.AppendLine("Volume: " & Exp_Vol.Text)
-            writingfile.AppendLine("WaterplanArea: " & EXP_WAREA.Text)
-            writingfile.AppendLine("RNON: " & Rnon)
-            writingfile.AppendLine("DNON: " & Dnon)
-            writingfile.AppendLine("AWLVOL: " & AWLVOL)
-            writingfile.AppendLine("Initial_Surge_Position: " & Post_Surge.Text)
-            writingfile.AppendLine("Initial_Sway_Position: " & Post_Sway.Text)
-            writingfile.AppendLine("Heading_Angle: " & HeadAngle.Text)
-            writingfile.AppendLine(MType.MName)
-            writingfile.AppendLine("All Number Already non-dimensional except Initial_Surge_Position and Initial_Sway_Position")
             writer.Write(CrLfText(writingfile.ToString()))
         End Using
         writingfile.Clear()

@@ -203,6 +203,17 @@ Public Class InputJobsTests
                    update.update_hydrosta.PerformClick()
                    Dim cylinder = Lines(folder, "Model_2", "Hydrostatic")
                    Assert.Equal({"KXX: 0.25", "Cylinder"}, {cylinder(4), cylinder(18)})
+                   ' A box that does not convert refuses the update and leaves the file as it was.
+                   main.Btn_ModifyModel.PerformClick()
+                   update = MyProject.Forms.UpdateHydrostatic
+                   For Each box In {update.EXP_Len, update.EXP_KXX}
+                       Dim kept = box.Text
+                       box.Text = ""
+                       Assert.Throws(Of InvalidCastException)(AddressOf update.update_hydrosta.PerformClick)
+                       Assert.Equal(cylinder, Lines(folder, "Model_2", "Hydrostatic"))
+                       box.Text = kept
+                   Next
+                   update.Close()
 
                    main.ComboB_Model_Sel.SelectedItem = "Model 1"
                    main.Btn_DelModel.PerformClick()

@@ -192,11 +192,14 @@ Partial Public Class Main_Form
         ElseIf SetChk.Status(3) = 4 Then
             chk = 0
         End If
-        ' The buttons are only switched on here, never off.
+        ' The buttons follow the check, so a folder with incomplete input switches them off again.
         If chk = 1 Then                    'If cHK=0 Then everything not complete
 
             Btn_RunExe.Enabled = True
             Btn_StopExe.Enabled = True
+        Else
+            Btn_RunExe.Enabled = False
+            Btn_StopExe.Enabled = False
         End If
     End Sub
 

@@ -33,6 +33,15 @@ Public Class InputJobsTests
                                 "With Hydrodynamic Interaction Calculation", main.MathModelInfor.Text)
                    Assert.True(main.Btn_RunExe.Enabled)
 
+                   ' A folder whose input is not complete switches Run off again.
+                   Dim incomplete = Project.NewFolder()
+                   Project.Start(incomplete)
+                   Project.AddModels(Sub(m) Project.SaveEllipsoid(m))
+                   main = Project.Start(folder)
+                   main.ProjectFolder.Text = incomplete
+                   Project.Answer("Cancel", AddressOf main.Btn_SelProjFolder.PerformClick)
+                   Assert.False(main.Btn_RunExe.Enabled)
+
                    ' A new empty folder after it begins as the program's start: nothing of the old project.
                    main.ComboB_Model_Sel.SelectedItem = "Model 1"
                    main.ProjectFolder.Text = Project.NewFolder()

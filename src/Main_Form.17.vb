@@ -171,10 +171,10 @@ ib30:    'triangle vertices
 
         Dim V1(4), V2(4), VX1, VX2, VY1, VY2, DO1, DO2, DO3, DP12, DP23, DP31, DQ12, DQ23, DQ31, MU1, MU2, MU3, MU4, CO1, DSUM, DSUM1 As Double
         ' This is a 2-D frame with P1 at the origin: L3 on the negative axis when DOT>0, L2 on the
-        ' second axis, L1 on the positive axis. When DOT=0, P1 is L3 itself and RO3=0.
+        ' second axis, L1 on the positive axis when DOT<1. When DOT=0, P1 is L3 itself and RO3=0.
         V1(1) = -1 * Sign(DOT) * Sqrt(RO3) : V2(1) = 0
         V1(2) = 0.0 : V2(2) = Sqrt(RO2)
-        V1(3) = Sqrt(RO1) : V2(3) = 0.0
+        V1(3) = Sign(1 - DOT) * Sqrt(RO1) : V2(3) = 0.0
         ' Repeating the first vertex closes the outline, so the edges run L3 to L2, L2 to L1, L1
         ' to L3.
         V1(4) = V1(1) : V2(4) = V2(1)

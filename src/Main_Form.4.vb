@@ -390,14 +390,13 @@ Partial Public Class Main_Form
     Private Sub FolderControl()
 
         ' An empty path creates nothing. A folder without General gets one created. A folder
-        ' without ProjStat begins as the program's start leaves it: every status zero, the lists
-        ' empty and Run disabled.
+        ' without ProjStat begins as the program's start leaves it: every status zero and the lists
+        ' empty, so StartChk, which follows, disables Run.
         If My.Computer.FileSystem.FileExists(FolderAdd + "\General\ProjStat") Then
             ReadProjStatus()
         Else
             ReDim SetChk.Status(4) : SetChk.Sel_Inter = 0
             List_ModelInfor.Items.Clear() : List_WaveLgt.Items.Clear() : List_WaveDirect.Items.Clear()
-            Btn_RunExe.Enabled = False : Btn_StopExe.Enabled = False
         End If
         Arrangement_List()
         If My.Computer.FileSystem.DirectoryExists(FolderAdd) Then
